@@ -1,0 +1,32 @@
+Imports LicenseManager
+
+Imports Orm.Data
+
+Public Class Dichiarazioni
+
+    ''' <summary>
+    ''' These connections are shared by the whole application. The Inizializza methods must set the
+    ''' dialect, file and password before any query runs.
+    ''' </summary>
+    Public Shared DB As New OrmDb
+    Public Shared DBDocfa As New OrmDb
+
+    Public Shared Sub InizializzaConnessioneDatabase()
+
+        DB.TipoDialettoSQL = OrmDb.SqlDialetto.JET
+        DB.NomeDataBase = ProductConfiguration.Current.NomeDatabase
+        DB.Password = License.CurrentProductInfo.DatabasePassword
+
+    End Sub
+
+    Public Shared Sub InizializzaConnessioneDatabaseProdotti()
+
+        DBDocfa.TipoDialettoSQL = OrmDb.SqlDialetto.JET
+        ' Opens the Cessioni product's database with that product's own password.
+        DBDocfa.NomeDataBase = ProductConnection.GetProductConnection(ProductInfo.ProductType.Cessioni)
+        DBDocfa.Password = ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.Cessioni).DatabasePassword
+
+    End Sub
+
+
+End Class
