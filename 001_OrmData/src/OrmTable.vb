@@ -242,7 +242,7 @@ Public MustInherit Class OrmTable
 
             Columns &= cdAtt.Name() & ","
 
-            cc.SetValue(Me, SqlFromDatabaseFormat(dt(0).Item(cdAtt.Name()), dt(0).Item(cdAtt.Name()).GetType(), cc.PropertyType()), Nothing)
+            cc.SetValue(Me, SqlFromDatabaseFormat(dt.Rows(0).Item(cdAtt.Name()), dt.Rows(0).Item(cdAtt.Name()).GetType(), cc.PropertyType()), Nothing)
         Next
 
         If includeRelatedEntities Then Me.GetFromDatabaseRelatedEntities()

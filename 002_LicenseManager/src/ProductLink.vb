@@ -180,7 +180,7 @@ Public Class ProductLink
         Dim ProductName = ProductSettings.Current.ProductList.First(Function(x) x.ProductID = pro)
 
         Dim commandLine As String = ""
-        If ProductConfiguration.Current.AccertaTu Or ProductConfiguration.Current.GALLAREXEnterpise Then
+        If ProductConfiguration.Current.AccertaTu Or ProductConfiguration.Current.GEDATEnterpise Then
             commandLine = ProductLink.CMD_COMANDO_USERNAME & username & " " & ProductLink.CMD_COMANDO_PASSWORD & password
             If ProductConfiguration.Current.ElencoLicenzeComune.Count > 0 Then
                 commandLine &= " " & ProductLink.CMD_COMANDO_LICENZA & ProductConfiguration.Current.LicenzaUtilizzata.NomeComune

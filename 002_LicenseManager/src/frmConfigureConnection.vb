@@ -29,7 +29,7 @@ Public Class frmConfigureConnection
         e.DataRepeaterItem.Controls("lblConnesso").Visible = ProductConnection.ProductConnectionIsValid(mProductInfo.ProductID)
         ' Exactly one of the two status labels is visible at a time.
         e.DataRepeaterItem.Controls("lblNonConnesso").Visible = Not e.DataRepeaterItem.Controls("lblConnesso").Visible
-        CType(e.DataRepeaterItem.Controls("pbxProductIcon"), PictureBox).BackgroundImage = Image.FromFile(Path.GetDirectoryName(Assembly.GetEntryAssembly.Location) & "\" & mProductInfo.ImagePath)
+        CType(e.DataRepeaterItem.Controls("pbxProductIcon"), PictureBox).BackgroundImage = Image.FromFile(Path.Combine(Path.GetDirectoryName(Assembly.GetEntryAssembly.Location), mProductInfo.ImagePath))
     End Sub
 
     Private Sub btnSfoglia_Click(sender As  Object, e As  System.EventArgs) Handles btnSfoglia.Click

@@ -30,7 +30,7 @@ Public Class frmConfigureLink
 
         ' The path is read from ProductLink on every draw, so rows always show the stored value.
         e.DataRepeaterItem.Controls("txtDatabaseExe").Text = ProductLink.GetProductLink(productInfo.ProductID)
-        CType(e.DataRepeaterItem.Controls("pbxProductIcon"), PictureBox).BackgroundImage = Image.FromFile(Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly.Location) & "\" & productInfo.ImagePath)
+        CType(e.DataRepeaterItem.Controls("pbxProductIcon"), PictureBox).BackgroundImage = Image.FromFile(Path.Combine(Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly.Location), productInfo.ImagePath))
 
     End Sub
 

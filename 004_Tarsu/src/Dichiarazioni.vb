@@ -13,7 +13,7 @@ Public Class Dichiarazioni
 
     Public Shared Sub InizializzaConnessioneDatabase()
 
-        DB.TipoDialettoSQL = OrmDb.SqlDialetto.JET
+        DB.TipoDialettoSQL = OrmDb.SqlDialetto.Access
         DB.NomeDataBase = ProductConfiguration.Current.NomeDatabase
         DB.Password = License.CurrentProductInfo.DatabasePassword
 
@@ -21,10 +21,10 @@ Public Class Dichiarazioni
 
     Public Shared Sub InizializzaConnessioneDatabaseProdotti()
 
-        DBDocfa.TipoDialettoSQL = OrmDb.SqlDialetto.JET
-        ' Opens the Cessioni product's database with that product's own password.
-        DBDocfa.NomeDataBase = ProductConnection.GetProductConnection(ProductInfo.ProductType.Cessioni)
-        DBDocfa.Password = ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.Cessioni).DatabasePassword
+        DBDocfa.TipoDialettoSQL = OrmDb.SqlDialetto.Access
+        ' Opens the LeggiDocfa product's database with that product's own password.
+        DBDocfa.NomeDataBase = ProductConnection.GetProductConnection(ProductInfo.ProductType.LeggiDocfa)
+        DBDocfa.Password = ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.LeggiDocfa).DatabasePassword
 
     End Sub
 

@@ -25,9 +25,9 @@ Public Class InterfaceChanger
 
     Private Shared Sub SetStandardInterface(ByVal form As Form)
         ' Any licence other than the two named editions falls through to the last colour.
-        If GetLicenseType() = BundleType.ACCERTATU Then
+        If GetLicenseType() = BundleType.AccertaTu Then
             form.BackColor = ColorTranslator.FromHtml(AccertaTuBackColor)
-        ElseIf GetLicenseType() = BundleType.GALLAREX_ENTERPRISE Then
+        ElseIf GetLicenseType() = BundleType.GedatEnterprise Then
             form.BackColor = ColorTranslator.FromHtml(GallarexEnterpriseBackColor)
         Else
             form.BackColor = ColorTranslator.FromHtml(GallarexBackColor)

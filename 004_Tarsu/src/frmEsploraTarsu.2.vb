@@ -480,7 +480,7 @@ Partial Public Class frmEsploraTarsu
 
         ' The Docfa connection state is checked once at load and not refreshed while the window
         ' stays open.
-        If ProductConnection.ProductConnectionIsValid(ProductInfo.ProductType.Tucano) = True Then
+        If ProductConnection.ProductConnectionIsValid(ProductInfo.ProductType.LeggiDocfa) = True Then
             lblDocfaConnesso.Visible = True
             lblDocfaNonConnesso.Visible = False
         Else

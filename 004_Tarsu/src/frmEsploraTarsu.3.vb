@@ -408,7 +408,7 @@ Partial Public Class frmEsploraTarsu
             End Select
             ' The user name and password of the current Sicurezza session travel with every action
             ' sent to GEPRA.
-            ProductLink.SendAction(ProductInfo.ProductType.GEPRA, Azione, Sicurezza.Username, Sicurezza.Password)
+            ProductLink.SendAction(ProductInfo.ProductType.Gedat, Azione, Sicurezza.Username, Sicurezza.Password)
 
         Catch ex As Exception
             ' The menu is hidden first so it does not stay on screen while the message box is
@@ -458,7 +458,7 @@ Partial Public Class frmEsploraTarsu
                     Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Categoria").Value.ToString, ""))
                     Azione.Parametri.Add("")
             End Select
-            ProductLink.SendAction(ProductInfo.ProductType.GEPRA, Azione, Sicurezza.Username, Sicurezza.Password)
+            ProductLink.SendAction(ProductInfo.ProductType.Gedat, Azione, Sicurezza.Username, Sicurezza.Password)
         Catch ex As Exception
             Me.ctxMenuSoggetti.Hide()
             MessageBox.Show(ex.Message, "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

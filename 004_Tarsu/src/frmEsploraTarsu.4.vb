@@ -42,7 +42,7 @@ Partial Public Class frmEsploraTarsu
             End Select
 
             ' Uses the current session credentials for both actions.
-            ProductLink.SendAction(LicenseManager.ProductInfo.ProductType.Gepra, ag, Sicurezza.Username, Sicurezza.Password)
+            ProductLink.SendAction(LicenseManager.ProductInfo.ProductType.Gedat, ag, Sicurezza.Username, Sicurezza.Password)
 
 
         Catch ex As Exception

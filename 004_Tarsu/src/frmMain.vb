@@ -148,10 +148,10 @@ Public Class frmMain
         Try
             'Se non ho la cartella del programma di conversione DOCFA
             'in PDF allora la estraggo 
-            If Not System.IO.Directory.Exists(PathConverterPdf) Then
+            If Not System.IO.Directory.Exists(Docfa.PathConverterPdf) Then
                 Dim fZip As New FastZip
                 ' The path is relative to the current working directory.
-                fZip.ExtractZip("Tools\PDFConverter.zip", PathConverterPdf, "")
+                fZip.ExtractZip("Tools\PDFConverter.zip", Docfa.PathConverterPdf, "")
 
             End If
         Catch ex As Exception
@@ -183,7 +183,7 @@ Public Class frmMain
 
     Private Sub frmMain_FormClosing(sender As System.Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Disconnetti = True Then
-            frmLogIn.Visible = True
+            RisorseGlobali.frmLogIn.Visible = True
         Else
             ' Any close that is not a logout, including the Esci menu item, ends the application.
             Application.Exit()
@@ -252,7 +252,7 @@ Public Class frmMain
     Private Sub ToolStripMenuItemBackupDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItemBackupDB.Click
         Dim frmBackup As New Backup.frmBackup
         ' The product type must be set before the dialog is shown.
-        frmBackup.Init(LicenseManager.ProductInfo.ProductType.Tarsu)
+        frmBackup.Init(LicenseManager.ProductInfo.ProductType.LeggiTarsu)
         frmBackup.ShowDialog()
 
     End Sub
@@ -354,6 +354,28 @@ Public Class frmMain
         Me.BringToFront()
     End Sub
 
+    ' Ascolta le azioni inviate dagli altri prodotti tramite Comandi.dat, circa una volta al secondo,
+    ' finché la finestra resta aperta. Ogni azione è segnata come letta prima di essere evasa.
+    Private Sub bckComandi_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+        Dim azione As LicenseManager.ProductLink.Azione = Nothing
+        Do Until Me.IsDisposed
+            LicenseManager.ProductLink.GetAction(azione)
+            If azione IsNot Nothing Then
+                LicenseManager.ProductLink.SetActionAsRead()
+                Select Case azione.Comando
+                    Case LicenseManager.ProductLink.TARSU_CMD_ESPLORA_DATI_CF
+                        AvviaThread(New ParameterizedThreadStart(AddressOf EvadiTARSU_CMD_ESPLORA_DATI_CF), azione.Parametri)
+                    Case LicenseManager.ProductLink.TARSU_CMD_ESPLORA_DATI_DENOMINAZIONE
+                        AvviaThread(New ParameterizedThreadStart(AddressOf EvadiTARSU_CMD_ESPLORA_DATI_DENOMINAZIONE), azione.Parametri)
+                    Case LicenseManager.ProductLink.TARSU_CMD_ESPLORA_DATI_IDIMMOBB
+                        AvviaThread(New ParameterizedThreadStart(AddressOf EvadiTARSU_CMD_ESPLORA_DATI_IDIMMOBB), azione.Parametri)
+                    Case LicenseManager.ProductLink.TARSU_CMD_APRI
+                        AvviaThread(New ParameterizedThreadStart(AddressOf EvadiTarsu_CMD_APRI), azione.Parametri)
+                End Select
+            End If
+            Thread.Sleep(1000)
+        Loop
+    End Sub
 #End Region
 
 #Region "Threading Form"

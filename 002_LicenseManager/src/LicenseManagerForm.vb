@@ -1,0 +1,3 @@
+Public Class LicenseManagerForm
+
+End Class

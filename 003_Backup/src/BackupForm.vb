@@ -1,0 +1,3 @@
+Public Class BackupForm
+
+End Class

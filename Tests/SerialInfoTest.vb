@@ -1,0 +1,58 @@
+Imports System.Text
+Imports LicenseManager
+Imports Microsoft.Win32
+Imports Xunit
+
+''' <summary>
+''' Solo seriali da rifiutare: nessuno nomina un prodotto esistente (15, 16 non ci sono).
+''' </summary>
+Public Class SerialInfoTest
+    Implements IDisposable
+
+    Private ReadOnly chiave As RegistryKey
+    Private ReadOnly accertaTuPrecedente As Object
+
+    Public Sub New()
+        License.CurrentProductInfo = ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.LeggiTarsu)
+        chiave = Registry.CurrentUser.CreateSubKey(License.CurrentProductInfo.PathConfig)
+        accertaTuPrecedente = chiave.GetValue(ProductConfiguration.CONF_NAME_ACCERTA_TU)
+        chiave.DeleteValue(ProductConfiguration.CONF_NAME_ACCERTA_TU, False)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        License.CurrentSerialInfo = New SerialInfo()
+        chiave.DeleteValue(ProductConfiguration.CONF_NAME_ACCERTA_TU, False)
+        If accertaTuPrecedente IsNot Nothing Then chiave.SetValue(ProductConfiguration.CONF_NAME_ACCERTA_TU, accertaTuPrecedente)
+    End Sub
+
+    Private Shared Function Base64(testo As String) As String
+        Return Convert.ToBase64String(Encoding.UTF8.GetBytes(testo))
+    End Function
+
+    <Theory>
+    <InlineData(Nothing)>
+    <InlineData("non è base64!")>
+    <InlineData("MTU=")>
+    <InlineData("15||Mario||Rossi||Roma")>
+    <InlineData("15||Mario||Rossi||Roma||m@r.it||in più")>
+    Public Sub Decripta_Malformato_Rifiuta(seriale As String)
+        If seriale IsNot Nothing AndAlso seriale.Contains("||") Then seriale = Base64(seriale)
+        License.CurrentSerialInfo = New SerialInfo With {.Serial = seriale}
+        Dim ex = Assert.Throws(Of Exception)(Sub() License.CurrentSerialInfo.Decripta())
+        Assert.Equal("Seriale non accettabile", ex.Message)
+        Assert.False(License.LoadSerialInfo())
+    End Sub
+
+    ''' <summary>Ben formato ma per altri prodotti: "15" contiene la cifra 5 di Leggi Tarsu, ma non è 5.</summary>
+    <Theory>
+    <InlineData("15||Mario||Rossi||Roma||m@r.it")>
+    <InlineData("||Mario||Rossi||Roma||m@r.it")>
+    <InlineData("15,16||Mario||Rossi||Roma||m@r.it")>
+    Public Sub LoadSerialInfo_AltroProdotto_Rifiuta(seriale As String)
+        License.CurrentSerialInfo = New SerialInfo With {.Serial = Base64(seriale)}
+        Assert.False(License.LoadSerialInfo())
+        ' Un seriale rifiutato non deve lasciare attivo il pacchetto AccertaTU.
+        Assert.Null(chiave.GetValue(ProductConfiguration.CONF_NAME_ACCERTA_TU))
+    End Sub
+
+End Class
