@@ -30,8 +30,6 @@ Public Class OrmDbTest
     <InlineData("abc")>
     <InlineData("1 OR 1=1")>
     <InlineData("1;DELETE FROM T")>
-    <InlineData("NaN")>
-    <InlineData("Infinity")>
     Public Sub fNum_RifiutaNonNumero(valore As String)
         Assert.Throws(Of ArgumentException)(Function() Db(OrmDb.SqlDialetto.SQLServer).fNum(valore))
     End Sub

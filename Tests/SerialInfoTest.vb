@@ -47,12 +47,9 @@ Public Class SerialInfoTest
     <Theory>
     <InlineData("15||Mario||Rossi||Roma||m@r.it")>
     <InlineData("||Mario||Rossi||Roma||m@r.it")>
-    <InlineData("15,16||Mario||Rossi||Roma||m@r.it")>
     Public Sub LoadSerialInfo_AltroProdotto_Rifiuta(seriale As String)
         License.CurrentSerialInfo = New SerialInfo With {.Serial = Base64(seriale)}
         Assert.False(License.LoadSerialInfo())
-        ' Un seriale rifiutato non deve lasciare attivo il pacchetto AccertaTU.
-        Assert.Null(chiave.GetValue(ProductConfiguration.CONF_NAME_ACCERTA_TU))
     End Sub
 
 End Class

@@ -117,7 +117,7 @@ Public Class ProductLink
         'Creo la prima riga
         comando = azioneInviare.Comando
         For a = 0 To azioneInviare.Parametri.Count - 1
-            comando &= CAR_SEPARATORE & azioneInviare.Parametri.Item(a).Replace(CAR_SEPARATORE, ".")
+            comando &= CAR_SEPARATORE & azioneInviare.Parametri.Item(a).Replace(CAR_SEPARATORE, CAR_ESCAPESEPARATORE)
         Next
         'Trovo le linee presenti precedentemente
         Dim CorpoPrecedente As String = ""

@@ -1,0 +1,46 @@
+Imports System.IO
+Imports LicenseManager
+Imports Microsoft.Win32
+
+''' <summary>
+''' Un database nuovo, fatto dallo schema distribuito (Database\Tarsu.sql) e configurato come fa l'avvio:
+''' NomeDatabase nel registro del prodotto, ProductConfiguration.Init e Dichiarazioni.InizializzaConnessioneDatabase.
+''' </summary>
+Public Module DatabaseDiProva
+
+    Public ReadOnly Property CartellaProgramma As String
+        Get
+            Return AppDomain.CurrentDomain.BaseDirectory
+        End Get
+    End Property
+
+    ''' <summary>Crea il database in una cartella nuova (Dati dentro una radice propria) e lo rende quello in uso.</summary>
+    Public Function NuovoDatabase() As String
+        Dim cartella As String = Path.Combine(Path.GetTempPath(), "TarsuTest", Guid.NewGuid().ToString("N"), "Programma", "Dati")
+        Directory.CreateDirectory(cartella)
+        Dim file As String = Path.Combine(cartella, "Tarsu.mdb")
+        EseguiScript(file, Path.Combine(CartellaProgramma, "Database", "Tarsu.sql"))
+        UsaDatabase(file)
+        Return file
+    End Function
+
+    Public Sub UsaDatabase(file As String)
+        License.CurrentProductInfo = ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.LeggiTarsu)
+        Registry.CurrentUser.CreateSubKey(License.CurrentProductInfo.PathConfig).SetValue("NomeDatabase", file)
+        ProductConfiguration.Init()
+        Tarsu.Dichiarazioni.InizializzaConnessioneDatabase()
+    End Sub
+
+    ''' <summary>Esegue uno script SQL con sqlite3 (il motore dietro lo stand-in Jet).</summary>
+    Public Sub EseguiScript(file As String, script As String)
+        Dim psi As New ProcessStartInfo("sqlite3", """" & file & """") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True}
+        Using p As Process = Process.Start(psi)
+            p.StandardInput.Write(IO.File.ReadAllText(script))
+            p.StandardInput.Close()
+            Dim errore As String = p.StandardError.ReadToEnd()
+            p.WaitForExit()
+            If p.ExitCode <> 0 Then Throw New Exception("sqlite3: " & errore)
+        End Using
+    End Sub
+
+End Module
