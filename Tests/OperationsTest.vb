@@ -45,6 +45,9 @@ Public Class OperationsTest
         File.WriteAllText(Dato("Escluso.txt"), "fuori dal backup")
         Dim op As New Operations()
         op.Backup(ProductInfo.ProductType.LeggiTarsu, zip)
+        Using z As New ZipFile(zip)
+            Assert.Equal({"Tarsu.mdb", "ArchivioPlanimetrie/1/a.tif"}, z.Cast(Of ZipEntry).Select(Function(v) v.Name))
+        End Using
 
         File.WriteAllText(Dato("Tarsu.mdb"), "db modificato")
         File.Delete(Dato("ArchivioPlanimetrie/1/a.tif"))

@@ -47,6 +47,7 @@ Public Class SerialInfoTest
     <Theory>
     <InlineData("15||Mario||Rossi||Roma||m@r.it")>
     <InlineData("||Mario||Rossi||Roma||m@r.it")>
+    <InlineData("6,15||Mario||Rossi||Roma||m@r.it")>
     Public Sub LoadSerialInfo_AltroProdotto_Rifiuta(seriale As String)
         License.CurrentSerialInfo = New SerialInfo With {.Serial = Base64(seriale)}
         Assert.False(License.LoadSerialInfo())

@@ -35,6 +35,7 @@ Public MustInherit Class OrmTable
             If Not IsExternalTransaction Then Transaction.Rollback()
             Throw ex
         Finally
+            If Not IsExternalTransaction Then Transaction = Nothing
             If Not IsExternalConnection Then Connection.Close() : Connection = Nothing
         End Try
 
@@ -146,6 +147,7 @@ Public MustInherit Class OrmTable
         Vals = Vals.Substring(0, Vals.Length - 1)
 
         Db.ExecQry("INSERT INTO " & tdAtt.Name & "(" & Fields & ") VALUES (" & Vals & ")", Connection, Transaction)
+        EntityFromDatabase = True
     End Sub
 
     Private Sub Update()

@@ -760,7 +760,7 @@ Public Class TarsuEsplora
                  "(SELECT SUM(SuperficieA) FROM DatiMetrici WHERE DatiMetrici.Uiu_id=Uiu.Uiu_Id AND Ambiente='E') AS TotE," & _
                  "(SELECT SUM(SuperficieA) FROM DatiMetrici WHERE DatiMetrici.Uiu_id=Uiu.Uiu_Id AND Ambiente='F') AS TotF," & _
                  "(SELECT SUM(SuperficieA) FROM DatiMetrici WHERE DatiMetrici.Uiu_id=Uiu.Uiu_Id AND Ambiente='H') AS TotH," & _
-        "Identificativo.IncrociaDocfa ," & _
+        "Identificativo.IncrociaDocfa ,Identificativo.IncrociaPlanimetria ," & _
         " Indirizzo.Toponimo & ' ' & Indirizzo.Denom & ' ' & Indirizzo.Civico AS IndirizzoFabbricato," & _
         "Indirizzo.Localita, Ubicazione.Piano, Ubicazione.Interno, Ubicazione.Scala " & _
         " FROM ((((Uiu  LEFT JOIN Identificativo ON Uiu.Uiu_Id = Identificativo.Uiu_Id) " & _
@@ -831,7 +831,7 @@ Public Class TarsuEsplora
                  "(SELECT SUM(SuperficieA) FROM DatiMetrici WHERE DatiMetrici.Uiu_id=Uiu.Uiu_Id AND Ambiente='E') AS TotE," & _
                  "(SELECT SUM(SuperficieA) FROM DatiMetrici WHERE DatiMetrici.Uiu_id=Uiu.Uiu_Id AND Ambiente='F') AS TotF," & _
                  "(SELECT SUM(SuperficieA) FROM DatiMetrici WHERE DatiMetrici.Uiu_id=Uiu.Uiu_Id AND Ambiente='H') AS TotH," & _
-        "Identificativo.IncrociaDocfa ," & _
+        "Identificativo.IncrociaDocfa ,Identificativo.IncrociaPlanimetria ," & _
       "Indirizzo.Toponimo & ' ' & Indirizzo.Denom & ' ' & Indirizzo.Civico AS IndirizzoFabbricato," & _
       " Ubicazione.Piano, Ubicazione.Interno, Ubicazione.Scala,Indirizzo.Localita" & _
         " FROM ((((((Uiu  LEFT JOIN Identificativo ON Uiu.Uiu_Id = Identificativo.Uiu_Id) " & _
@@ -982,8 +982,10 @@ Public Class TarsuEsplora
 
         ' Lists the co-owners of one building. Natural persons are kept even without a matching
         ' municipality, while legal entities need their seat in Comuni. UNION drops identical
-        ' rows, and column 4 sorts by surname or company name.
-        Dim sql As String = " SELECT Pf.Soggetti_Id, Pf.Pf_Id AS IDPers,Pf.CF, Pf.Cognome AS Denominazione, Pf.Nome, IIf(Pf.Sesso=1,'M','F') AS Sesso, " & _
+        ' rows, and column 4 sorts by surname or company name. The alias keeps the name Soggetti_Id,
+        ' which the grid setup looks for, where an engine names a column of the parenthesised join
+        ' after both of its tables (SQLite gives Soggetti_Id:1).
+        Dim sql As String = " SELECT Pf.Soggetti_Id AS Soggetti_Id, Pf.Pf_Id AS IDPers,Pf.CF, Pf.Cognome AS Denominazione, Pf.Nome, IIf(Pf.Sesso=1,'M','F') AS Sesso, " & _
                              DB.FormattaDataGGMMAAAA("Pf.DataNascita") & " AS DataNascita, Comuni.comune, Comuni.provincia" & _
                             " FROM  Comuni  RIGHT JOIN (Soggetti  INNER JOIN Pf ON Soggetti.Soggetti_Id = Pf.Soggetti_Id) ON Comuni.codice_catastale = Pf.Comune " & _
                             " WHERE Soggetti.Uiu_Id=" & DB.fStr(Uiu) & _

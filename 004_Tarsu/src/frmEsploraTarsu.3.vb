@@ -256,20 +256,20 @@ Partial Public Class frmEsploraTarsu
 
         'Verifica se la colonna è quella di Docfa
         If grdFabbricati.Columns("IncrociaDocfa") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdFabbricati.Columns("IncrociaDocfa").Index Then
-            ' Values are read from the selected row, not from e.RowIndex, so this relies on the
-            ' click having already selected the clicked row.
-            Dim strTest2 As String = Me.grdFabbricati.SelectedRows(0).Cells("IncrociaDocfa").Value.ToString
+            ' Values are read from the clicked row: the grid may raise CellClick before it selects
+            ' that row (Mono does), so SelectedRows can still be empty or hold the previous row.
+            Dim strTest2 As String = Me.grdFabbricati.Rows(e.RowIndex).Cells("IncrociaDocfa").Value.ToString
             ' Only "S" opens the form. Any other value leaves the click without effect.
             If strTest2 = "S" Then
                 'Istanzazione Docfa
                 frmDocfa = New frmDocfa
                 With frmDocfa
                     'Metodi per passare i dati da una griglia all'altra
-                    .lblSezione.Text = Me.grdFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString
-                    .lblFoglio.Text = Me.grdFabbricati.SelectedRows(0).Cells("Foglio").Value.ToString
-                    .lblNumero.Text = Me.grdFabbricati.SelectedRows(0).Cells("Numero").Value.ToString
-                    .lblDenominatore.Text = Me.grdFabbricati.SelectedRows(0).Cells("Denominatore").Value.ToString
-                    .lblSubalterno.Text = Me.grdFabbricati.SelectedRows(0).Cells("Sub").Value.ToString
+                    .lblSezione.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("SezUrb").Value.ToString
+                    .lblFoglio.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Foglio").Value.ToString
+                    .lblNumero.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Numero").Value.ToString
+                    .lblDenominatore.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Denominatore").Value.ToString
+                    .lblSubalterno.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Sub").Value.ToString
                 End With
                 'Visualizzazione docfa
                 frmDocfa.ShowDialog()
@@ -277,17 +277,17 @@ Partial Public Class frmEsploraTarsu
         End If
         'Apertura Form PlanimetriaDocfa se il click è sul pulsante
         If grdFabbricati.Columns("IncrociaPlanimetria") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdFabbricati.Columns("IncrociaPlanimetria").Index Then
-            Dim strTest2 As String = Me.grdFabbricati.SelectedRows(0).Cells("IncrociaPlanimetria").Value.ToString
+            Dim strTest2 As String = Me.grdFabbricati.Rows(e.RowIndex).Cells("IncrociaPlanimetria").Value.ToString
             If strTest2 = "S" Then
                 'Istanzazione PlanimetriaDocfa
                 frmPlanimetrie = New frmPlanimetrie
                 With frmPlanimetrie
                     'Metodi per passare i dati da una griglia all'altra
-                    .lblSezione.Text = Me.grdFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString
-                    .lblFoglio.Text = Me.grdFabbricati.SelectedRows(0).Cells("Foglio").Value.ToString
-                    .lblNumero.Text = Me.grdFabbricati.SelectedRows(0).Cells("Numero").Value.ToString
-                    .lblDenominatore.Text = Me.grdFabbricati.SelectedRows(0).Cells("Denominatore").Value.ToString
-                    .lblSubalterno.Text = Me.grdFabbricati.SelectedRows(0).Cells("Sub").Value.ToString
+                    .lblSezione.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("SezUrb").Value.ToString
+                    .lblFoglio.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Foglio").Value.ToString
+                    .lblNumero.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Numero").Value.ToString
+                    .lblDenominatore.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Denominatore").Value.ToString
+                    .lblSubalterno.Text = Me.grdFabbricati.Rows(e.RowIndex).Cells("Sub").Value.ToString
                 End With
                 'Visualizzazione PlanimetriaDocfa
                 frmPlanimetrie.ShowDialog()
@@ -302,17 +302,17 @@ Partial Public Class frmEsploraTarsu
         Dim frmPlanimetrie As frmPlanimetrie
         'Verifica se la colonna è quella di Docfa
         If grdSoggettiFabbricati.Columns("IncrociaDocfa") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdSoggettiFabbricati.Columns("IncrociaDocfa").Index Then
-            Dim strTest2 As String = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("IncrociaDocfa").Value.ToString
+            Dim strTest2 As String = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("IncrociaDocfa").Value.ToString
             If strTest2 = "S" Then
                 'Istanzazione Docfa
                 frmDocfa = New frmDocfa
                 With frmDocfa
                     'Metodi per passare i dati da una griglia all'altra
-                    .lblSezione.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString
-                    .lblFoglio.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Foglio").Value.ToString
-                    .lblNumero.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Numero").Value.ToString
-                    .lblDenominatore.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Denominatore").Value.ToString
-                    .lblSubalterno.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Sub").Value.ToString
+                    .lblSezione.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("SezUrb").Value.ToString
+                    .lblFoglio.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Foglio").Value.ToString
+                    .lblNumero.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Numero").Value.ToString
+                    .lblDenominatore.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Denominatore").Value.ToString
+                    .lblSubalterno.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Sub").Value.ToString
                 End With
                 'Visualizzazione docfa
                 frmDocfa.ShowDialog()
@@ -320,17 +320,17 @@ Partial Public Class frmEsploraTarsu
         End If
         'Apertura Form PlanimetriaDocfa se il click è sul pulsante
         If grdSoggettiFabbricati.Columns("IncrociaPlanimetria") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdSoggettiFabbricati.Columns("IncrociaPlanimetria").Index Then
-            Dim strTest2 As String = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("IncrociaPlanimetria").Value.ToString
+            Dim strTest2 As String = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("IncrociaPlanimetria").Value.ToString
             If strTest2 = "S" Then
                 'Istanzazione PlanimetriaDocfa
                 frmPlanimetrie = New frmPlanimetrie
                 With frmPlanimetrie
                     'Metodi per passare i dati da una griglia all'altra
-                    .lblSezione.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString
-                    .lblFoglio.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Foglio").Value.ToString
-                    .lblNumero.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Numero").Value.ToString
-                    .lblDenominatore.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Denominatore").Value.ToString
-                    .lblSubalterno.Text = Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Sub").Value.ToString
+                    .lblSezione.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("SezUrb").Value.ToString
+                    .lblFoglio.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Foglio").Value.ToString
+                    .lblNumero.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Numero").Value.ToString
+                    .lblDenominatore.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Denominatore").Value.ToString
+                    .lblSubalterno.Text = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("Sub").Value.ToString
                 End With
                 'Visualizzazione PlanimetriaDocfa
                 frmPlanimetrie.ShowDialog()

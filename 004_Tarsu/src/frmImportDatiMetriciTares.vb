@@ -73,9 +73,9 @@ Public Class frmImportDatiMetriciTares
     Public Function ControllaSeFilePresente(ByVal nome As String) As Boolean
         Dim item As ListViewItem
         For Each item In lstFileImport.Items
-            ' Rows are keyed by folder & "\" & name, compared as exact, case-sensitive strings.
+            ' Rows are keyed by Path.Combine(folder, name), compared as exact, case-sensitive strings.
             ' The worker's progress updates find their row by the same key.
-            If item.SubItems(1).Text & "\" & item.SubItems(0).Text = nome Then
+            If IO.Path.Combine(item.SubItems(1).Text, item.SubItems(0).Text) = nome Then
                 Return True
             End If
         Next
@@ -139,7 +139,7 @@ Public Class frmImportDatiMetriciTares
         Dim item As ListViewItem
         For Each item In lstFileImport.Items
             Dim info As New InformazioniFlusso()
-            info.Path = item.SubItems(1).Text & "\" & item.SubItems(0).Text
+            info.Path = IO.Path.Combine(item.SubItems(1).Text, item.SubItems(0).Text)
             ' A row with an ID is passed along but skipped by the worker. A row without one leaves
             ' IDImport as Nothing.
             If item.SubItems(3).Text <> "" Then
@@ -164,7 +164,7 @@ Public Class frmImportDatiMetriciTares
         Dim item, found As ListViewItem
         found = Nothing
         For Each item In lstFileImport.Items
-            If item.SubItems(1).Text & "\" & item.SubItems(0).Text = path Then
+            If IO.Path.Combine(item.SubItems(1).Text, item.SubItems(0).Text) = path Then
                 found = item
                 Exit For
             End If

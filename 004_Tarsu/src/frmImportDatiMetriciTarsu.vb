@@ -70,10 +70,10 @@ Public Class frmImportDatiMetriciTarsu
 
     Public Function ControllaSeFilePresente(ByVal nome As String) As Boolean
         For Each FileItem As ListViewItem In lstFileImport.Items
-            ' The path is rebuilt as folder & "\" & name, and the comparison is exact and
+            ' The path is rebuilt as Path.Combine(folder, name), and the comparison is exact and
             ' case-sensitive. AggiornaImportato and btnAvviaImport_Click build paths the same way,
             ' so all three must stay in step.
-            Dim PercorsoCompleto As String = FileItem.SubItems(1).Text & "\" & FileItem.SubItems(0).Text
+            Dim PercorsoCompleto As String = IO.Path.Combine(FileItem.SubItems(1).Text, FileItem.SubItems(0).Text)
             If PercorsoCompleto = nome Then
                 Return True
             End If
@@ -122,7 +122,7 @@ Public Class frmImportDatiMetriciTarsu
             Dim listaIDD As List(Of InformazioniFlusso) = New List(Of InformazioniFlusso)
             For Each x As ListViewItem In lstFileImport.Items
                 Dim xx As InformazioniFlusso = New InformazioniFlusso()
-                xx.Path = x.SubItems(1).Text & "\" & x.SubItems(0).Text
+                xx.Path = IO.Path.Combine(x.SubItems(1).Text, x.SubItems(0).Text)
                 ' If the hidden column is empty, IDImport is left as Nothing. VB's = treats
                 ' Nothing as equal to "", so DoWork still imports the file.
                 If x.SubItems(3).Text <> "" Then
@@ -155,7 +155,7 @@ Public Class frmImportDatiMetriciTarsu
         'cerco il file nella lista
         Dim listItem As ListViewItem = Nothing
         For Each i As ListViewItem In lstFileImport.Items
-            If i.SubItems(1).Text & "\" & i.SubItems(0).Text = path Then
+            If IO.Path.Combine(i.SubItems(1).Text, i.SubItems(0).Text) = path Then
                 listItem = i
                 Exit For
             End If

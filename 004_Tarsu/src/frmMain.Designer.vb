@@ -145,7 +145,6 @@ Partial Class frmMain
         Me.tlsmnEseguiImportDatiMetriciTares.Name = "tlsmnEseguiImportDatiMetriciTares"
         Me.tlsmnEseguiImportDatiMetriciTares.Size = New System.Drawing.Size(350, 24)
         Me.tlsmnEseguiImportDatiMetriciTares.Text = "Esegui import flussi Dati Metrici TARES"
-        Me.tlsmnEseguiImportDatiMetriciTares.Visible = False
         '
         'tlsmnImportPlanimetrie
         '
@@ -153,7 +152,6 @@ Partial Class frmMain
         Me.tlsmnImportPlanimetrie.Name = "tlsmnImportPlanimetrie"
         Me.tlsmnImportPlanimetrie.Size = New System.Drawing.Size(350, 24)
         Me.tlsmnImportPlanimetrie.Text = "Esegui import flussi Planimetrie Immobili"
-        Me.tlsmnImportPlanimetrie.Visible = False
         '
         'RiepToolStripMenuItem
         '
@@ -385,14 +383,12 @@ Partial Class frmMain
         Me.ImportaFlussiDatiMetriciTARES.Name = "ImportaFlussiDatiMetriciTARES"
         Me.ImportaFlussiDatiMetriciTARES.Size = New System.Drawing.Size(311, 24)
         Me.ImportaFlussiDatiMetriciTARES.Text = "Importa flussi Dati Metrici TARES"
-        Me.ImportaFlussiDatiMetriciTARES.Visible = False
         '
         'ImportaFlussiPlanimetrieImmobiliToolStripMenuItem
         '
         Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Name = "ImportaFlussiPlanimetrieImmobiliToolStripMenuItem"
         Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Size = New System.Drawing.Size(311, 24)
         Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Text = "Importa flussi Planimetrie Immobili"
-        Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Visible = False
         '
         'ctxSincronizzazione
         '
@@ -411,7 +407,6 @@ Partial Class frmMain
         Me.btnSincronizzaDatiMetriciPlanimetrie.Name = "btnSincronizzaDatiMetriciPlanimetrie"
         Me.btnSincronizzaDatiMetriciPlanimetrie.Size = New System.Drawing.Size(237, 24)
         Me.btnSincronizzaDatiMetriciPlanimetrie.Text = "Dati Metrici/Planimetrie"
-        Me.btnSincronizzaDatiMetriciPlanimetrie.Visible = False
         '
         'ToolStripMenuItem6
         '

@@ -186,7 +186,9 @@ Public Class frmMain
             RisorseGlobali.frmLogIn.Visible = True
         Else
             ' Any close that is not a logout, including the Esci menu item, ends the application.
-            Application.Exit()
+            ' Application.Exit closes this form again (ApplicationExitCall): that close must not call
+            ' it once more (Mono has no guard against it and overflows the stack).
+            If e.CloseReason <> CloseReason.ApplicationExitCall Then Application.Exit()
         End If
 
     End Sub

@@ -10,6 +10,18 @@
  *                     asks SQLite to load this same library as an extension;
  *   SQLExecDirect,
  *   SQLPrepare        rewrite the Jet SQL the program sends into SQLite SQL.
+ *
+ * In CREATE TABLE and ALTER TABLE ADD the Jet column types become the ones
+ * that read back as Jet's do (see column_def):
+ *   datetime, date, time  ->  TEXT: the program writes dates as 'dd/mm/yyyy'
+ *                             text, which the SQLite driver misreads from a
+ *                             column declared as a date (month and day);
+ *   long                  ->  INTEGER: the SQLite driver gives a column
+ *                             declared "long" to .NET as text, Jet's Long
+ *                             is a 32-bit integer;
+ *   varchar, char, text,
+ *   memo                  ->  the same type COLLATE NOCASE, as Jet compares
+ *                             text without regard to case.
  * Every other ODBC function is found by unixODBC in libsqlite3odbc.so
  * through the link dependency.
  *
@@ -353,11 +365,115 @@ static void rewrite_level(const char *s, size_t n, size_t *pos, Buf *out,
     *pos = i;
 }
 
+/* Is the word s[a..b) one of the words in list? */
+static int word_in(const char *s, size_t a, size_t b, const char *const *list)
+{
+    for (int i = 0; list[i]; i++)
+        if (strlen(list[i]) == b - a && strncasecmp(s + a, list[i], b - a) == 0)
+            return 1;
+    return 0;
+}
+
+/*
+ * Writes the column definition s[a..b) ("Name Type[(n)] ...") with its Jet
+ * type translated as told at the top of this file. Table constraints are
+ * written unchanged.
+ */
+static void column_def(const char *s, size_t a, size_t b, Buf *out)
+{
+    static const char *const constraint[] = {"CONSTRAINT", "PRIMARY", "UNIQUE",
+                                             "FOREIGN", "CHECK", NULL};
+    static const char *const date[] = {"datetime", "date", "time", NULL};
+    static const char *const longint[] = {"long", NULL};
+    static const char *const text[] = {"varchar", "char", "text", "memo",
+                                       NULL};
+    size_t n0 = name_end(s, a, b), t0 = skip_ws(s, n0, b), t1 = t0, e;
+
+    while (t1 < b && wordch((unsigned char)s[t1]))
+        t1++;
+    if (word_in(s, a, n0, constraint) || t1 == t0) {
+        put(out, s + a, b - a);
+        return;
+    }
+    put(out, s + a, t0 - a);
+    if (word_in(s, t0, t1, date)) {
+        puts_(out, "TEXT");
+    } else if (word_in(s, t0, t1, longint)) {
+        puts_(out, "INTEGER");
+    } else if (word_in(s, t0, t1, text)) {
+        e = skip_ws(s, t1, b);
+        if (e < b && s[e] == '(') {
+            while (e < b && s[e] != ')')
+                e++;
+            if (e < b)
+                e++;
+            t1 = e;
+        }
+        put(out, s + t0, t1 - t0);
+        puts_(out, " COLLATE NOCASE");
+    } else {
+        put(out, s + t0, t1 - t0);
+    }
+    put(out, s + t1, b - t1);
+}
+
+/* Splits s[i..n) at the commas outside quotes and parentheses, up to the
+   ")" that closes the list (nested) or the end, and writes each piece
+   through column_def, with its blanks around kept; returns the end. */
+static size_t column_list(const char *s, size_t i, size_t n, Buf *out)
+{
+    while (i < n && s[i] != ')') {
+        size_t start = i, a, b;
+        int depth = 0;
+        while (i < n && !(depth == 0 && (s[i] == ',' || s[i] == ')'))) {
+            if (s[i] == '\'' || s[i] == '"' || s[i] == '[' || s[i] == '`') {
+                i = quoted_end(s, i, n);
+                continue;
+            }
+            if (s[i] == '(')
+                depth++;
+            else if (s[i] == ')')
+                depth--;
+            i++;
+        }
+        a = skip_ws(s, start, i);
+        b = i;
+        while (b > a && isspace((unsigned char)s[b - 1]))
+            b--;
+        put(out, s + start, a - start);
+        column_def(s, a, b, out);
+        put(out, s + b, i - b);
+        if (i < n && s[i] == ',')
+            put(out, s + i++, 1);
+    }
+    return i;
+}
+
+/* CREATE TABLE t (columns) with the column types translated; 1 if done. */
+static int rewrite_create(const char *s, size_t n, Buf *out)
+{
+    size_t i = skip_ws(s, 0, n), e;
+
+    if (!(e = keyword(s, i, n, "CREATE")))
+        return 0;
+    if (!(e = keyword(s, skip_ws(s, e, n), n, "TABLE")))
+        return 0;
+    e = name_end(s, skip_ws(s, e, n), n);
+    i = skip_ws(s, e, n);
+    if (i >= n || s[i] != '(')
+        return 0;
+    put(out, s, i + 1);
+    i = column_list(s, i + 1, n, out);
+    put(out, s + i, n - i);
+    return 1;
+}
+
 /*
  * Jet DDL that SQLite does not take:
  *   ALTER TABLE t ALTER COLUMN ...   SQLite columns have no fixed type, so
  *                                    it is accepted and does nothing;
- *   ALTER TABLE t ADD [COLUMN] a T, b T   becomes one ALTER TABLE per column.
+ *   ALTER TABLE t ADD [COLUMN] a T, b T   becomes one ALTER TABLE per column
+ *                                    (with the type translated by column_def).
  * Returns 1 when s was handled (the result is in out), else 0.
  */
 static int rewrite_alter(const char *s, size_t n, Buf *out)
@@ -412,7 +528,7 @@ static int rewrite_alter(const char *s, size_t n, Buf *out)
             puts_(out, "ALTER TABLE ");
             put(out, s + t0, t1 - t0);
             puts_(out, " ADD COLUMN ");
-            put(out, s + start, end - start);
+            column_def(s, start, end, out);
         }
         if (i < n)
             i++; /* the comma */
@@ -426,7 +542,7 @@ static char *jet_to_sqlite(const char *sql, size_t n)
     Buf alt = {0}, out = {0};
     size_t pos = 0;
 
-    if (rewrite_alter(sql, n, &alt)) {
+    if (rewrite_alter(sql, n, &alt) || rewrite_create(sql, n, &alt)) {
         if (alt.oom)
             return NULL;
         sql = alt.p;

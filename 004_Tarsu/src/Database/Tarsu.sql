@@ -1,7 +1,8 @@
 -- Empty Tarsu database at build 16, as AggiornamentiVersione leaves it.
 -- Jet compares text without regard to case, so text columns are COLLATE NOCASE.
 -- Dates written by the program (fDate) are 'dd/mm/yyyy' text.
--- Tables and columns that AggiornamentiVersione creates keep the types it gives them.
+-- Tables and columns that AggiornamentiVersione creates have the types it gives them as the
+-- Jet stand-in turns them into SQLite ones: long is INTEGER, datetime is TEXT, varchar is NOCASE.
 
 CREATE TABLE DatabaseInfo (
   Versione INTEGER,
@@ -28,7 +29,7 @@ CREATE TABLE Sincronizzazione (
 INSERT INTO Sincronizzazione (CatastoPlanimetrieSincronizzati, CatastoDocfaSincronizzati) VALUES ('N', 'N');
 
 CREATE TABLE DatiTipoImport (
-  IDTipoImport LONG,
+  IDTipoImport INTEGER,
   DescrizioneTipoImport VARCHAR(255) COLLATE NOCASE,
   DescrizioneShortTipoImport VARCHAR(255) COLLATE NOCASE
 );
@@ -37,24 +38,25 @@ INSERT INTO DatiTipoImport (IDTipoImport, DescrizioneTipoImport, DescrizioneShor
 
 -- Plan flows (Planimetrie.EseguiImport).
 CREATE TABLE CAT_PlanimetrieImport (
-  IDImport LONG,
-  DataImportazione DATETIME,
-  NumeroRighe LONG,
+  IDImport INTEGER,
+  DataImportazione TEXT,
+  NumeroRighe INTEGER,
   CONSTRAINT PK_PlanimetrieImport PRIMARY KEY (IDImport)
 );
 
+-- As Jet does, a value that is not a number for a Long column or too long for a VarChar is refused.
 CREATE TABLE CAT_Planimetrie (
-  IDPlanimetria LONG,
-  fIDImport LONG,
-  Comune VARCHAR(4) COLLATE NOCASE,
-  Campo1 VARCHAR(20) COLLATE NOCASE,
-  Identificativo LONG,
-  Sezione VARCHAR(3) COLLATE NOCASE,
-  Foglio VARCHAR(4) COLLATE NOCASE,
-  Numero VARCHAR(5) COLLATE NOCASE,
-  Denominatore VARCHAR(5) COLLATE NOCASE,
-  Subalterno VARCHAR(5) COLLATE NOCASE,
-  NomeFile VARCHAR(255) COLLATE NOCASE,
+  IDPlanimetria INTEGER,
+  fIDImport INTEGER,
+  Comune VARCHAR(4) COLLATE NOCASE CHECK (length(Comune) <= 4),
+  Campo1 VARCHAR(20) COLLATE NOCASE CHECK (length(Campo1) <= 20),
+  Identificativo INTEGER CHECK (typeof(Identificativo) IN ('integer', 'null')),
+  Sezione VARCHAR(3) COLLATE NOCASE CHECK (length(Sezione) <= 3),
+  Foglio VARCHAR(4) COLLATE NOCASE CHECK (length(Foglio) <= 4),
+  Numero VARCHAR(5) COLLATE NOCASE CHECK (length(Numero) <= 5),
+  Denominatore VARCHAR(5) COLLATE NOCASE CHECK (length(Denominatore) <= 5),
+  Subalterno VARCHAR(5) COLLATE NOCASE CHECK (length(Subalterno) <= 5),
+  NomeFile VARCHAR(255) COLLATE NOCASE CHECK (length(NomeFile) <= 255),
   CONSTRAINT PK_Planimetrie PRIMARY KEY (IDPlanimetria)
 );
 
@@ -65,7 +67,7 @@ CREATE TABLE DatiRichiesta (
   DataIniziale TEXT COLLATE NOCASE,
   N_File INTEGER,
   N_File_Tot INTEGER,
-  fIDTipoImport LONG
+  fIDTipoImport INTEGER
 );
 
 CREATE TABLE DatiOut (
@@ -119,9 +121,9 @@ CREATE TABLE DatiMetrici (
 );
 
 CREATE TABLE DatiNuovi (
-  IDImport LONG,
-  SuperficieTotale LONG,
-  SuperficieConvenzionale LONG,
+  IDImport INTEGER,
+  SuperficieTotale INTEGER,
+  SuperficieConvenzionale INTEGER,
   DataInizioValidita VARCHAR(8) COLLATE NOCASE,
   DataFineValidita VARCHAR(8) COLLATE NOCASE,
   DataCertificazione VARCHAR(8) COLLATE NOCASE,
@@ -131,14 +133,14 @@ CREATE TABLE DatiNuovi (
 );
 
 CREATE TABLE Provvedimento (
-  IDImport LONG,
+  IDImport INTEGER,
   Data VARCHAR(8) COLLATE NOCASE,
   Protocollo VARCHAR(255) COLLATE NOCASE,
   DatiNuovi_Id VARCHAR(255) COLLATE NOCASE
 );
 
 CREATE TABLE CodiceStradaNazionale (
-  IDImport LONG,
+  IDImport INTEGER,
   Comune VARCHAR(4) COLLATE NOCASE,
   ProgStrada VARCHAR(20) COLLATE NOCASE,
   DatiNuovi_Id VARCHAR(255) COLLATE NOCASE
