@@ -129,6 +129,20 @@ Public Class OrmTableTest
         Assert.Empty(Righe("SELECT * FROM Unita"))
     End Sub
 
+    ''' <summary>Anche al secondo salvataggio dello stesso oggetto un errore annulla l'aggiornamento.</summary>
+    <Fact>
+    Public Sub SaveChanges_ErroreAlSecondoSalvataggio_Annulla()
+        Dim f As New Fabbricato(db) With {.Indirizzo = "VIA ROMA"}
+        f.Unita.Add(New Unita With {.Subalterno = "1"})
+        f.SaveChanges(True)
+
+        f.Indirizzo = "VIA NUOVA"
+        f.Unita.Add(New Unita With {.IdUnita = 0, .Subalterno = "chiave doppia"})
+        Assert.ThrowsAny(Of DbException)(Sub() f.SaveChanges(True))
+        Assert.Equal({"0|VIA ROMA|"}, Righe("SELECT * FROM Fabbricati"))
+        Assert.Equal({"0|0|1"}, Righe("SELECT * FROM Unita"))
+    End Sub
+
     <Theory>
     <InlineData("aggiorna", "Nessuna chiave primaria specificata per l'aggiornamento del tipo")>
     <InlineData("elimina", "Nessuna chiave primaria specificata per l'eliminazione del tipo")>

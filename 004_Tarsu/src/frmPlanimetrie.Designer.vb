@@ -211,7 +211,7 @@ Partial Class frmPlanimetrie
         Me.grdPlanimetrie.Name = "grdPlanimetrie"
         Me.grdPlanimetrie.ReadOnly = True
         Me.grdPlanimetrie.RowHeadersVisible = False
-        Me.grdPlanimetrie.RowTemplate.Height = 16
+        Me.grdPlanimetrie.RowTemplate.Height = 20
         Me.grdPlanimetrie.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.grdPlanimetrie.Size = New System.Drawing.Size(920, 251)
         Me.grdPlanimetrie.TabIndex = 24
