@@ -1,47 +1,18 @@
 Imports System.Data.Common
 Imports System.IO
 Imports Orm.Data
+Imports OrmDataEsempio
 Imports Xunit
 
 ''' <summary>
 ''' OrmTable su un database nuovo dello stand-in Jet (un file vuoto è un database SQLite vuoto),
-''' con le tabelle create da OrmDb.ExecQry.
+''' con le tabelle create da OrmDb.ExecQry e le entità dell'esempio di OrmData (Fabbricato, UnitaImmobiliare).
 ''' </summary>
 Public Class OrmTableTest
     Implements IDisposable
 
-    <OrmTableDefinition("Fabbricati")>
-    Public Class Fabbricato
-        Inherits OrmTable
-        Public Sub New(Optional db As OrmDb = Nothing, Optional conn As DbConnection = Nothing, Optional trans As DbTransaction = Nothing)
-            MyBase.New(db, conn, trans)
-        End Sub
-        <OrmColumnDefinition("IdFabbricato", GetType(Integer), True)>
-        Public Property IdFabbricato As Integer?
-        <OrmColumnDefinition("Indirizzo", GetType(String))>
-        Public Property Indirizzo As String
-        <OrmColumnDefinition("Superficie", GetType(Double))>
-        Public Property Superficie As Double?
-        <OrmForeignKey("IdFabbricato", "IdFabbricato")>
-        Public Property Unita As New List(Of Unita)
-    End Class
-
-    <OrmTableDefinition("Unita")>
-    Public Class Unita
-        Inherits OrmTable
-        Public Sub New(Optional db As OrmDb = Nothing, Optional conn As DbConnection = Nothing, Optional trans As DbTransaction = Nothing)
-            MyBase.New(db, conn, trans)
-        End Sub
-        <OrmColumnDefinition("IdUnita", GetType(Integer), True)>
-        Public Property IdUnita As Integer?
-        <OrmColumnDefinition("IdFabbricato", GetType(Integer))>
-        Public Property IdFabbricato As Integer?
-        <OrmColumnDefinition("Subalterno", GetType(String))>
-        Public Property Subalterno As String
-    End Class
-
     ''' <summary>Una colonna di un tipo che OrmTable non sa scrivere.</summary>
-    <OrmTableDefinition("Unita")>
+    <OrmTableDefinition("UnitaImmobiliari")>
     Public Class UnitaNonScrivibile
         Inherits OrmTable
         <OrmColumnDefinition("IdUnita", GetType(Integer), True)>
@@ -75,7 +46,7 @@ Public Class OrmTableTest
         IO.File.WriteAllBytes(file, {})
         db = New OrmDb With {.TipoDialettoSQL = OrmDb.SqlDialetto.Access, .NomeDataBase = file}
         db.ExecQry("CREATE TABLE Fabbricati (IdFabbricato INTEGER PRIMARY KEY, Indirizzo TEXT(100), Superficie DOUBLE)")
-        db.ExecQry("CREATE TABLE Unita (IdUnita INTEGER PRIMARY KEY, IdFabbricato INTEGER, Subalterno TEXT(10))")
+        db.ExecQry("CREATE TABLE UnitaImmobiliari (IdUnita INTEGER PRIMARY KEY, IdFabbricato INTEGER, Subalterno TEXT(10), Superficie DOUBLE)")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -91,19 +62,19 @@ Public Class OrmTableTest
     <Fact>
     Public Sub SaveChanges_Aggiorna_Rilegge_EliminaACascata()
         Dim f As New Fabbricato(db) With {.Indirizzo = "VIA DELL'ORTO 1?", .Superficie = 120.5}
-        f.Unita.Add(New Unita With {.Subalterno = "1"})
-        f.Unita.Add(New Unita With {.Subalterno = "2"})
+        f.Unita.Add(New UnitaImmobiliare With {.Subalterno = "1"})
+        f.Unita.Add(New UnitaImmobiliare With {.Subalterno = "2"})
         f.SaveChanges(True)
         Assert.Equal({"0|VIA DELL'ORTO 1?|120,5"}, Righe("SELECT * FROM Fabbricati"))
-        Assert.Equal({"0|0|1", "1|0|2"}, Righe("SELECT * FROM Unita ORDER BY IdUnita"))
+        Assert.Equal({"0|0|1", "1|0|2"}, Righe("SELECT IdUnita, IdFabbricato, Subalterno FROM UnitaImmobiliari ORDER BY IdUnita"))
 
         ' Lo stesso oggetto salvato di nuovo aggiorna, unità nuova compresa.
         f.Indirizzo = "VIA ROMA 2"
         f.Unita(1).Subalterno = "2A"
-        f.Unita.Add(New Unita With {.Subalterno = "3"})
+        f.Unita.Add(New UnitaImmobiliare With {.Subalterno = "3"})
         f.SaveChanges(True)
         Assert.Equal({"0|VIA ROMA 2|120,5"}, Righe("SELECT * FROM Fabbricati"))
-        Assert.Equal({"0|0|1", "1|0|2A", "2|0|3"}, Righe("SELECT * FROM Unita ORDER BY IdUnita"))
+        Assert.Equal({"0|0|1", "1|0|2A", "2|0|3"}, Righe("SELECT IdUnita, IdFabbricato, Subalterno FROM UnitaImmobiliari ORDER BY IdUnita"))
 
         Dim letto As New Fabbricato(db) With {.IdFabbricato = 0}
         letto.GetFromDatabase(letto, True)
@@ -113,7 +84,7 @@ Public Class OrmTableTest
 
         letto.Delete(True)
         Assert.Empty(Righe("SELECT * FROM Fabbricati"))
-        Assert.Empty(Righe("SELECT * FROM Unita"))
+        Assert.Empty(Righe("SELECT IdUnita, IdFabbricato, Subalterno FROM UnitaImmobiliari"))
         Dim ex = Assert.Throws(Of Exception)(Sub() letto.GetFromDatabase(letto))
         Assert.Equal("Entità non presente nel database", ex.Message)
     End Sub
@@ -126,21 +97,21 @@ Public Class OrmTableTest
         Dim ex = Assert.Throws(Of NotImplementedException)(Sub() f.SaveChanges(True))
         Assert.Contains("System.Boolean", ex.Message)
         Assert.Empty(Righe("SELECT * FROM Fabbricati"))
-        Assert.Empty(Righe("SELECT * FROM Unita"))
+        Assert.Empty(Righe("SELECT IdUnita, IdFabbricato, Subalterno FROM UnitaImmobiliari"))
     End Sub
 
     ''' <summary>Anche al secondo salvataggio dello stesso oggetto un errore annulla l'aggiornamento.</summary>
     <Fact>
     Public Sub SaveChanges_ErroreAlSecondoSalvataggio_Annulla()
         Dim f As New Fabbricato(db) With {.Indirizzo = "VIA ROMA"}
-        f.Unita.Add(New Unita With {.Subalterno = "1"})
+        f.Unita.Add(New UnitaImmobiliare With {.Subalterno = "1"})
         f.SaveChanges(True)
 
         f.Indirizzo = "VIA NUOVA"
-        f.Unita.Add(New Unita With {.IdUnita = 0, .Subalterno = "chiave doppia"})
+        f.Unita.Add(New UnitaImmobiliare With {.IdUnita = 0, .Subalterno = "chiave doppia"})
         Assert.ThrowsAny(Of DbException)(Sub() f.SaveChanges(True))
         Assert.Equal({"0|VIA ROMA|"}, Righe("SELECT * FROM Fabbricati"))
-        Assert.Equal({"0|0|1"}, Righe("SELECT * FROM Unita"))
+        Assert.Equal({"0|0|1"}, Righe("SELECT IdUnita, IdFabbricato, Subalterno FROM UnitaImmobiliari"))
     End Sub
 
     <Theory>
