@@ -164,19 +164,21 @@ static size_t keyword(const char *s, size_t i, size_t n, const char *kw)
     return i + k;
 }
 
-/* Words that may stand before "(" without being a function name. */
-static int sql_keyword(const char *s, size_t len)
+/* Is the word s[a..b) one of the words in list? */
+static int word_in(const char *s, size_t a, size_t b, const char *const *list)
 {
-    static const char *const kw[] = {
-        "AND", "OR", "NOT", "IN", "ON", "IS", "LIKE", "BETWEEN", "EXISTS",
-        "SELECT", "FROM", "WHERE", "HAVING", "BY", "JOIN", "AS", "SET",
-        "VALUES", "WHEN", "THEN", "ELSE", "CASE", "UNION", "ALL", "DISTINCT",
-        "INTO", "ANY", "SOME", "USING", NULL};
-    for (int i = 0; kw[i]; i++)
-        if (strlen(kw[i]) == len && strncasecmp(s, kw[i], len) == 0)
+    for (int i = 0; list[i]; i++)
+        if (strlen(list[i]) == b - a && strncasecmp(s + a, list[i], b - a) == 0)
             return 1;
     return 0;
 }
+
+/* Words that may stand before "(" without being a function name. */
+static const char *const sql_keywords[] = {
+    "AND", "OR", "NOT", "IN", "ON", "IS", "LIKE", "BETWEEN", "EXISTS",
+    "SELECT", "FROM", "WHERE", "HAVING", "BY", "JOIN", "AS", "SET",
+    "VALUES", "WHEN", "THEN", "ELSE", "CASE", "UNION", "ALL", "DISTINCT",
+    "INTO", "ANY", "SOME", "USING", NULL};
 
 /* Reads up to 4 digits; returns how many were read. */
 static int digits(const char *s, size_t *i, size_t n, int *v)
@@ -297,7 +299,7 @@ static void rewrite_level(const char *s, size_t n, size_t *pos, Buf *out,
         } else if (ch == '[' || ch == '"' || ch == '`' || wordch(ch)) {
             e = name_end(s, i, n);
             put(&text, s + i, e - i);
-            if (sql_keyword(s + i, e - i)) {
+            if (word_in(s, i, e, sql_keywords)) {
                 p.kind = P_OTHER;
             } else {
                 p.kind = P_OPERAND;
@@ -365,15 +367,6 @@ static void rewrite_level(const char *s, size_t n, size_t *pos, Buf *out,
     *pos = i;
 }
 
-/* Is the word s[a..b) one of the words in list? */
-static int word_in(const char *s, size_t a, size_t b, const char *const *list)
-{
-    for (int i = 0; list[i]; i++)
-        if (strlen(list[i]) == b - a && strncasecmp(s + a, list[i], b - a) == 0)
-            return 1;
-    return 0;
-}
-
 /*
  * Writes the column definition s[a..b) ("Name Type[(n)] ...") with its Jet
  * type translated as told at the top of this file. Table constraints are
@@ -417,25 +410,33 @@ static void column_def(const char *s, size_t a, size_t b, Buf *out)
     put(out, s + t1, b - t1);
 }
 
-/* Splits s[i..n) at the commas outside quotes and parentheses, up to the
-   ")" that closes the list (nested) or the end, and writes each piece
-   through column_def, with its blanks around kept; returns the end. */
+/* End of one item of a list at s[i]: the first "," or ")" outside quotes
+   and parentheses, or n. */
+static size_t item_end(const char *s, size_t i, size_t n)
+{
+    int depth = 0;
+    while (i < n && !(depth == 0 && (s[i] == ',' || s[i] == ')'))) {
+        if (s[i] == '\'' || s[i] == '"' || s[i] == '[' || s[i] == '`') {
+            i = quoted_end(s, i, n);
+            continue;
+        }
+        if (s[i] == '(')
+            depth++;
+        else if (s[i] == ')')
+            depth--;
+        i++;
+    }
+    return i;
+}
+
+/* Splits s[i..n) into its items (item_end), up to the ")" that closes the
+   list or the end, and writes each piece through column_def, with its
+   blanks around kept; returns the end. */
 static size_t column_list(const char *s, size_t i, size_t n, Buf *out)
 {
     while (i < n && s[i] != ')') {
         size_t start = i, a, b;
-        int depth = 0;
-        while (i < n && !(depth == 0 && (s[i] == ',' || s[i] == ')'))) {
-            if (s[i] == '\'' || s[i] == '"' || s[i] == '[' || s[i] == '`') {
-                i = quoted_end(s, i, n);
-                continue;
-            }
-            if (s[i] == '(')
-                depth++;
-            else if (s[i] == ')')
-                depth--;
-            i++;
-        }
+        i = item_end(s, i, n);
         a = skip_ws(s, start, i);
         b = i;
         while (b > a && isspace((unsigned char)s[b - 1]))
@@ -500,25 +501,14 @@ static int rewrite_alter(const char *s, size_t n, Buf *out)
         return 0;
     while (n > i && (isspace((unsigned char)s[n - 1]) || s[n - 1] == ';'))
         n--;
-    /* split the column list at commas outside quotes and parentheses */
+    /* one ALTER TABLE per item of the column list */
     while (i < n) {
         size_t start, end;
-        int depth = 0;
         i = skip_ws(s, i, n);
         if ((e = keyword(s, i, n, "COLUMN")))
             i = skip_ws(s, e, n);
         start = i;
-        while (i < n && !(depth == 0 && s[i] == ',')) {
-            if (s[i] == '\'' || s[i] == '"' || s[i] == '[' || s[i] == '`') {
-                i = quoted_end(s, i, n);
-                continue;
-            }
-            if (s[i] == '(')
-                depth++;
-            else if (s[i] == ')')
-                depth--;
-            i++;
-        }
+        i = item_end(s, i, n);
         end = i;
         while (end > start && isspace((unsigned char)s[end - 1]))
             end--;
