@@ -14,10 +14,21 @@ Public Module DatabaseDiProva
         End Get
     End Property
 
+    ''' <summary>Un file di esempio di Dati\, copiato accanto ai test.</summary>
+    Public Function FileDati(nome As String) As String
+        Return Path.Combine(CartellaProgramma, "Dati", nome)
+    End Function
+
+    ''' <summary>Una cartella nuova e vuota sotto la cartella temporanea.</summary>
+    Public Function NuovaCartella(ParamArray sotto As String()) As String
+        Dim cartella As String = Path.Combine({Path.GetTempPath(), "TarsuTest", Guid.NewGuid().ToString("N")}.Concat(sotto).ToArray())
+        Directory.CreateDirectory(cartella)
+        Return cartella
+    End Function
+
     ''' <summary>Crea il database in una cartella nuova (Dati dentro una radice propria) e lo rende quello in uso.</summary>
     Public Function NuovoDatabase() As String
-        Dim cartella As String = Path.Combine(Path.GetTempPath(), "TarsuTest", Guid.NewGuid().ToString("N"), "Programma", "Dati")
-        Directory.CreateDirectory(cartella)
+        Dim cartella As String = NuovaCartella("Programma", "Dati")
         Dim file As String = Path.Combine(cartella, "Tarsu.mdb")
         EseguiScript(file, Path.Combine(CartellaProgramma, "Database", "Tarsu.sql"))
         UsaDatabase(file)

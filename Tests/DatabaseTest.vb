@@ -19,10 +19,8 @@ Public Class DatabaseTest
 
     ''' <summary>Un database di una release vecchia (Dati\DatabaseVecchio.sql), in una cartella nuova.</summary>
     Private Shared Function DatabaseVecchio() As String
-        Dim cartella As String = Path.Combine(Path.GetTempPath(), "TarsuTest", Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(cartella)
-        Dim file As String = Path.Combine(cartella, "Tarsu.mdb")
-        DatabaseDiProva.EseguiScript(file, Path.Combine(DatabaseDiProva.CartellaProgramma, "Dati", "DatabaseVecchio.sql"))
+        Dim file As String = Path.Combine(DatabaseDiProva.NuovaCartella(), "Tarsu.mdb")
+        DatabaseDiProva.EseguiScript(file, DatabaseDiProva.FileDati("DatabaseVecchio.sql"))
         Return file
     End Function
 

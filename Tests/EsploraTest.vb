@@ -12,10 +12,6 @@ Imports Xunit
 ''' </summary>
 Public Module DatiEsplorazione
 
-    Public Function FileDati(nome As String) As String
-        Return Path.Combine(DatabaseDiProva.CartellaProgramma, "Dati", nome)
-    End Function
-
     Public Function DatabaseConFlussi() As String
         Dim database As String = DatabaseDiProva.NuovoDatabase()
         TarsuImport.EseguiImport(FileDati("DatiMetriciTarsu.xml"))
@@ -49,12 +45,6 @@ Public Module DatiEsplorazione
         IO.File.WriteAllText(file, contenuto)
         Process.Start(New ProcessStartInfo("chmod", "+x """ & file & """") With {.UseShellExecute = False}).WaitForExit()
     End Sub
-
-    Public Function NuovaCartella() As String
-        Dim cartella As String = Path.Combine(Path.GetTempPath(), "TarsuTest", Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(cartella)
-        Return cartella
-    End Function
 
 End Module
 

@@ -13,10 +13,6 @@ Public Class ImportTest
         "DatiMetrici", "Soggetti", "Pf", "Pnf", "DatiAtto", "Repertorio", "EsitiAgenzia", "EsitiComune", "Quadratura", "Riepilogo",
         "DatiNuovi", "Provvedimento", "CodiceStradaNazionale"}
 
-    Private Shared Function FileDati(nome As String) As String
-        Return Path.Combine(DatabaseDiProva.CartellaProgramma, "Dati", nome)
-    End Function
-
     Private Shared Function Leggi(sql As String) As DataTable
         Dim dt As New DataTable
         Dichiarazioni.DB.ExecQry(sql, dt)
@@ -155,8 +151,7 @@ Public Class ImportTest
     <Fact>
     Public Sub Planimetrie_RigaNonMemorizzabileAnnullaIlFlusso()
         DatabaseDiProva.NuovoDatabase()
-        Dim cartella As String = Path.Combine(Path.GetTempPath(), "TarsuTest", Guid.NewGuid().ToString("N"))
-        Directory.CreateDirectory(cartella)
+        Dim cartella As String = DatabaseDiProva.NuovaCartella()
         Dim file As String = Path.Combine(cartella, "Planimetrie.dat")
         ' L'identificativo della seconda riga non è un numero.
         IO.File.WriteAllText(file, "H501|PLN|1001||12|345||1|PLN0001001" & vbLf & "H501|PLN|X1002||12|346||3|PLN0001002" & vbLf)
