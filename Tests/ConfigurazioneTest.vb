@@ -138,7 +138,7 @@ Public Class ConfigurazioneTest
 
     ''' <summary>
     ''' "Configurazione connessione prodotti": la riga di Leggi Docfa trova il database due livelli sopra
-    ''' quello di Tarsu e lo salva; C la svuota, "Autoconfigura tutti" lo ritrova; DBDocfa apre quello.
+    ''' quello di Tarsu e lo salva; C la svuota, "Autoconfigura tutti" lo ritrova; chiusa la finestra, DBDocfa apre quello.
     ''' </summary>
     <Fact>
     Public Sub FinestraConnessioni_Trova_Pulisce_Riconfigura()
@@ -167,7 +167,18 @@ Public Class ConfigurazioneTest
             Assert.Equal(docfa, chiave.GetValue("ConnessioneLeggiDocfa"))
         End Using
 
-        Tarsu.Dichiarazioni.InizializzaConnessioneDatabaseProdotti()
+        ' Aperta e chiusa da File di frmMain, la connessione passa subito a DBDocfa, senza riavviare.
+        Tarsu.Dichiarazioni.DBDocfa.NomeDataBase = ""
+        Directory.CreateDirectory(Tarsu.Docfa.PathConverterPdf)
+        License.CurrentSerialInfo.Comune = "Comune di prova"
+        Dim chiudi As New Timer With {.Interval = 100}
+        AddHandler chiudi.Tick, Sub() Application.OpenForms.OfType(Of frmConfigureConnection)().FirstOrDefault()?.Close()
+        Using principale As New Tarsu.frmMain
+            principale.Show()
+            chiudi.Start()
+            CType(principale.MainMenuStrip.Items("FileToolStripMenuItem"), ToolStripMenuItem).DropDownItems("ToolStripMenuItem4").PerformClick()
+            chiudi.Stop()
+        End Using
         Assert.Equal(docfa, Tarsu.Dichiarazioni.DBDocfa.NomeDataBase)
     End Sub
 

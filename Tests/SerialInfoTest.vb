@@ -53,4 +53,27 @@ Public Class SerialInfoTest
         Assert.False(License.LoadSerialInfo())
     End Sub
 
+    ''' <summary>Senza seriale salvato: la finestra di attivazione annullata rifiuta la licenza ed è già chiusa.</summary>
+    <Fact>
+    Public Sub Validate_SenzaSeriale_AnnullaRifiutaEChiudeLaFinestra()
+        Dim seriale = chiave.GetValue("Seriale")
+        chiave.DeleteValue("Seriale", False)
+        Dim attivazione As frmMailSeriale = Nothing
+        Dim annulla As New Timer With {.Interval = 100}
+        AddHandler annulla.Tick, Sub()
+                                     Dim aperta = Application.OpenForms.OfType(Of frmMailSeriale)().FirstOrDefault()
+                                     If aperta Is Nothing Then Return
+                                     attivazione = aperta
+                                     aperta.DialogResult = DialogResult.Cancel
+                                 End Sub
+        annulla.Start()
+        Try
+            Assert.False(License.Validate(ProductInfo.ProductType.LeggiTarsu))
+        Finally
+            annulla.Stop()
+            If seriale IsNot Nothing Then chiave.SetValue("Seriale", seriale)
+        End Try
+        Assert.True(attivazione.IsDisposed)
+    End Sub
+
 End Class

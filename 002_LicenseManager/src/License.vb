@@ -16,18 +16,20 @@ Public Class License
         CurrentProductInfo = ProductSettings.Current.GetProductInfo(productID)
 
         While Not CheckIfExists()
-            Dim nuovoForm As New frmMailSeriale()
+            Using nuovoForm As New frmMailSeriale()
             If nuovoForm.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                 Return False
             End If
+            End Using
         End While
 
         While Not LoadSerialInfo()
             If MessageBox.Show("Seriale non valido, reinserire le informazioni sulla licenza?" & vbCrLf & vbCrLf & "ASSISTENZA " & ProductSettings.Current.AssistenzaNome.ToUpper & vbCrLf & "Telefono:  " & ProductSettings.Current.AssistenzaTelefono & vbCrLf & "Mail:      " & ProductSettings.Current.AssistenzaMail, "Attenzione", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Yes Then
-                Dim nuovoForm As New frmMailSeriale()
+                Using nuovoForm As New frmMailSeriale()
                 If nuovoForm.ShowDialog() = Windows.Forms.DialogResult.Cancel Then
                     Return False
                 End If
+                End Using
             Else
                 Return False
             End If

@@ -145,6 +145,7 @@ Partial Class frmMain
         Me.tlsmnEseguiImportDatiMetriciTares.Name = "tlsmnEseguiImportDatiMetriciTares"
         Me.tlsmnEseguiImportDatiMetriciTares.Size = New System.Drawing.Size(350, 24)
         Me.tlsmnEseguiImportDatiMetriciTares.Text = "Esegui import flussi Dati Metrici TARES"
+        Me.tlsmnEseguiImportDatiMetriciTares.Visible = False
         '
         'tlsmnImportPlanimetrie
         '
@@ -152,6 +153,7 @@ Partial Class frmMain
         Me.tlsmnImportPlanimetrie.Name = "tlsmnImportPlanimetrie"
         Me.tlsmnImportPlanimetrie.Size = New System.Drawing.Size(350, 24)
         Me.tlsmnImportPlanimetrie.Text = "Esegui import flussi Planimetrie Immobili"
+        Me.tlsmnImportPlanimetrie.Visible = False
         '
         'RiepToolStripMenuItem
         '
@@ -383,12 +385,14 @@ Partial Class frmMain
         Me.ImportaFlussiDatiMetriciTARES.Name = "ImportaFlussiDatiMetriciTARES"
         Me.ImportaFlussiDatiMetriciTARES.Size = New System.Drawing.Size(311, 24)
         Me.ImportaFlussiDatiMetriciTARES.Text = "Importa flussi Dati Metrici TARES"
+        Me.ImportaFlussiDatiMetriciTARES.Visible = False
         '
         'ImportaFlussiPlanimetrieImmobiliToolStripMenuItem
         '
         Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Name = "ImportaFlussiPlanimetrieImmobiliToolStripMenuItem"
         Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Size = New System.Drawing.Size(311, 24)
         Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Text = "Importa flussi Planimetrie Immobili"
+        Me.ImportaFlussiPlanimetrieImmobiliToolStripMenuItem.Visible = False
         '
         'ctxSincronizzazione
         '
@@ -407,6 +411,7 @@ Partial Class frmMain
         Me.btnSincronizzaDatiMetriciPlanimetrie.Name = "btnSincronizzaDatiMetriciPlanimetrie"
         Me.btnSincronizzaDatiMetriciPlanimetrie.Size = New System.Drawing.Size(237, 24)
         Me.btnSincronizzaDatiMetriciPlanimetrie.Text = "Dati Metrici/Planimetrie"
+        Me.btnSincronizzaDatiMetriciPlanimetrie.Visible = False
         '
         'ToolStripMenuItem6
         '

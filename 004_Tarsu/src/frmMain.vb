@@ -279,6 +279,8 @@ Public Class frmMain
         Dim frm As New LicenseManager.frmConfigureConnection
         frm.Icon = My.Resources.tarsu
         frm.ShowDialog()
+        ' La connessione salvata nella finestra vale subito, senza riavviare il programma.
+        InizializzaConnessioneDatabaseProdotti()
     End Sub
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem5.Click
         Dim frm As New LicenseManager.frmConfigureLink

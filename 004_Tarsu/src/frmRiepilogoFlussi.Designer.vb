@@ -68,7 +68,7 @@ Partial Class frmRiepilogoFlussi
         Me.btnChiudi.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnChiudi.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnChiudi.ForeColor = System.Drawing.Color.Red
-        Me.btnChiudi.Location = New System.Drawing.Point(783, 633)
+        Me.btnChiudi.Location = New System.Drawing.Point(783, 461)
         Me.btnChiudi.Name = "btnChiudi"
         Me.btnChiudi.Size = New System.Drawing.Size(84, 30)
         Me.btnChiudi.TabIndex = 2
@@ -143,9 +143,10 @@ Partial Class frmRiepilogoFlussi
         Me.GroupBox4.Controls.Add(Me.Label9)
         Me.GroupBox4.Location = New System.Drawing.Point(10, 467)
         Me.GroupBox4.Name = "GroupBox4"
-        Me.GroupBox4.Size = New System.Drawing.Size(859, 160)
+        Me.GroupBox4.Size = New System.Drawing.Size(280, 19)
         Me.GroupBox4.TabIndex = 15
         Me.GroupBox4.TabStop = False
+        Me.GroupBox4.Visible = False
         '
         'Label6
         '
@@ -174,7 +175,7 @@ Partial Class frmRiepilogoFlussi
         Me.grdTracciatoFlussiPlanimetrie.RowHeadersVisible = False
         Me.grdTracciatoFlussiPlanimetrie.RowTemplate.Height = 20
         Me.grdTracciatoFlussiPlanimetrie.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
-        Me.grdTracciatoFlussiPlanimetrie.Size = New System.Drawing.Size(846, 104)
+        Me.grdTracciatoFlussiPlanimetrie.Size = New System.Drawing.Size(267, 104)
         Me.grdTracciatoFlussiPlanimetrie.TabIndex = 6
         '
         'lblTracciatoPlanimetriNumeroFlussi
@@ -183,7 +184,7 @@ Partial Class frmRiepilogoFlussi
         Me.lblTracciatoPlanimetriNumeroFlussi.AutoSize = True
         Me.lblTracciatoPlanimetriNumeroFlussi.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lblTracciatoPlanimetriNumeroFlussi.ForeColor = System.Drawing.Color.MidnightBlue
-        Me.lblTracciatoPlanimetriNumeroFlussi.Location = New System.Drawing.Point(818, 130)
+        Me.lblTracciatoPlanimetriNumeroFlussi.Location = New System.Drawing.Point(239, 130)
         Me.lblTracciatoPlanimetriNumeroFlussi.Name = "lblTracciatoPlanimetriNumeroFlussi"
         Me.lblTracciatoPlanimetriNumeroFlussi.Size = New System.Drawing.Size(16, 14)
         Me.lblTracciatoPlanimetriNumeroFlussi.TabIndex = 10
@@ -194,7 +195,7 @@ Partial Class frmRiepilogoFlussi
         Me.btnTracciatoPlanimetrieElimina.Anchor = System.Windows.Forms.AnchorStyles.Top
         Me.btnTracciatoPlanimetrieElimina.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.btnTracciatoPlanimetrieElimina.ForeColor = System.Drawing.Color.Red
-        Me.btnTracciatoPlanimetrieElimina.Location = New System.Drawing.Point(302, 126)
+        Me.btnTracciatoPlanimetrieElimina.Location = New System.Drawing.Point(20, 123)
         Me.btnTracciatoPlanimetrieElimina.Name = "btnTracciatoPlanimetrieElimina"
         Me.btnTracciatoPlanimetrieElimina.Size = New System.Drawing.Size(240, 28)
         Me.btnTracciatoPlanimetrieElimina.TabIndex = 8
@@ -206,7 +207,7 @@ Partial Class frmRiepilogoFlussi
         Me.Label9.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Label9.AutoSize = True
         Me.Label9.Font = New System.Drawing.Font("Verdana", 9.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Label9.Location = New System.Drawing.Point(653, 130)
+        Me.Label9.Location = New System.Drawing.Point(74, 129)
         Me.Label9.Name = "Label9"
         Me.Label9.Size = New System.Drawing.Size(167, 14)
         Me.Label9.TabIndex = 9
@@ -216,7 +217,7 @@ Partial Class frmRiepilogoFlussi
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(879, 664)
+        Me.ClientSize = New System.Drawing.Size(879, 492)
         Me.Controls.Add(Me.GroupBox4)
         Me.Controls.Add(Me.GroupBox1)
         Me.Controls.Add(Me.btnChiudi)

@@ -7,7 +7,8 @@ Public Class frmRiepilogoFlussi
         ' batches.
         lblNumeroFlussiImportati.Text = grdRiepilogoFlussiDatiMetriciTarsu.Rows.Count.ToString
 
-        ' These column names must match the ones SettaGrigliaFlussi formats.
+        ' These column names must match the ones SettaGrigliaFlussi formats. This grid's group box
+        ' is hidden, but it is still filled.
         Fn.GrigliaRiempi(grdTracciatoFlussiPlanimetrie, Planimetrie.RicercaRiepilogoFlussi("IDImport,DataImportazione,NumeroRighe", "DataImportazione"))
         lblTracciatoPlanimetriNumeroFlussi.Text = grdTracciatoFlussiPlanimetrie.Rows.Count.ToString
 
