@@ -169,8 +169,7 @@ Public Class ConfigurazioneTest
 
         ' Aperta e chiusa da File di frmMain, la connessione passa subito a DBDocfa, senza riavviare.
         Tarsu.Dichiarazioni.DBDocfa.NomeDataBase = ""
-        Directory.CreateDirectory(Tarsu.Docfa.PathConverterPdf)
-        License.CurrentSerialInfo.Comune = "Comune di prova"
+        DatabaseDiProva.PreparaFinestraPrincipale()
         Dim chiudi As New Timer With {.Interval = 100}
         AddHandler chiudi.Tick, Sub() Application.OpenForms.OfType(Of frmConfigureConnection)().FirstOrDefault()?.Close()
         Using principale As New Tarsu.frmMain

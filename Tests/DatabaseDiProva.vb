@@ -42,6 +42,15 @@ Public Module DatabaseDiProva
         Tarsu.Dichiarazioni.InizializzaConnessioneDatabase()
     End Sub
 
+    ''' <summary>
+    ''' frmMain estrae il convertitore PDF a ogni avvio se la sua cartella manca (con un messaggio se non ci
+    ''' riesce): qui è già estratto. Il licenziatario è quello che il controllo della licenza ha letto.
+    ''' </summary>
+    Public Sub PreparaFinestraPrincipale()
+        Directory.CreateDirectory(Tarsu.Docfa.PathConverterPdf)
+        License.CurrentSerialInfo.Comune = "Comune di prova"
+    End Sub
+
     ''' <summary>Esegue uno script SQL con sqlite3 (il motore dietro lo stand-in Jet).</summary>
     Public Sub EseguiScript(file As String, script As String)
         Dim psi As New ProcessStartInfo("sqlite3", """" & file & """") With {.UseShellExecute = False, .RedirectStandardInput = True, .RedirectStandardError = True}

@@ -38,15 +38,6 @@ Public Class DatabaseTest
         Return contenitore.Controls.Find(nome, True)(0)
     End Function
 
-    ''' <summary>
-    ''' frmMain estrae il convertitore PDF a ogni avvio se la sua cartella manca (con un messaggio se non ci
-    ''' riesce): qui è già estratto. Il licenziatario è quello che il controllo della licenza ha letto.
-    ''' </summary>
-    Private Shared Sub PreparaFinestraPrincipale()
-        Directory.CreateDirectory(Docfa.PathConverterPdf)
-        License.CurrentSerialInfo.Comune = "Comune di prova"
-    End Sub
-
     <Theory>
     <InlineData(True)>
     <InlineData(False)>
