@@ -152,6 +152,11 @@ Public Class EsploraTest
         ' Un blocco per fabbricato posseduto, ciascuno con i suoi dati metrici.
         Assert.Equal(2, testo.Split({"-DATI FABBRICATO:"}, StringSplitOptions.None).Length - 1)
         Assert.Contains("Altri vani coperti", testo)
+
+        ' Una persona fisica senza sesso nei dati ha il suo riepilogo.
+        Dichiarazioni.DB.ExecQry("UPDATE Pf SET Sesso=NULL WHERE CF='BNCLRA80A41F205X'")
+        testo = IO.File.ReadAllText(esplora.SoggettoStampaDettaglio(False, "BNCLRA80A41F205X", "BIANCHI", "LAURA", "", "01/01/1980", "F205"))
+        Assert.Contains("-DATI FABBRICATO:", testo)
     End Sub
 
     <Fact>
@@ -176,11 +181,27 @@ Public Class EsploraTest
                 menu.Tag = CType(frm.Controls.Find("grdFabbricatiSoggetti", True)(0), DataGridView).Rows(0)
                 Dim voce As ToolStripItem = CType(Membro(frm, "tsitmInviaCruscottoAccertamento"), ToolStripItem)
                 GetType(frmEsploraTarsu).GetMethod("ctxMenuFabbricatiSoggetti_ItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {menu, New ToolStripItemClickedEventArgs(voce)})
+                ' Quattordici valori: modulo, soggetto e fabbricato selezionato.
+                Assert.Equal("Accertamento,5,01234567890,BOTTEGA ESEMPIO SRL,,,,12,346,,3,PIAZZA DEL POPOLO 2,,C01,",
+                             IO.File.ReadAllLines(Path.Combine(cartella, ProductLink.FILE_COMANDI))(0))
+
+                ' Dalla scheda soggetti: i fabbricati mostrati sono del soggetto selezionato, non di un altro cliccato col destro.
+                frm.SoggettiCerca()
+                Dim soggetti As DataGridView = CType(frm.Controls.Find("grdSoggetti", True)(0), DataGridView)
+                Dim rossi As DataGridViewRow = soggetti.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("CF").Value.ToString = "RSSMRA70A01H501U")
+                rossi.Selected = True
+                frm.SoggettiFabbricatiCerca()
+                Dim menuSoggetti As ContextMenuStrip = CType(Membro(frm, "ctxMenuSoggetti"), ContextMenuStrip)
+                Dim inviaSoggetto As MethodInfo = GetType(frmEsploraTarsu).GetMethod("ctxMenuSoggetti_ItemClicked", BindingFlags.NonPublic Or BindingFlags.Instance)
+                Dim voceSoggetti As ToolStripItem = CType(Membro(frm, "tsitmSoggettiCruscottoAccertamento"), ToolStripItem)
+                menuSoggetti.Tag = rossi
+                inviaSoggetto.Invoke(frm, {menuSoggetti, New ToolStripItemClickedEventArgs(voceSoggetti)})
+                Assert.Matches("^Accertamento,5,RSSMRA70A01H501U,ROSSI,,MARIO,.*345,", IO.File.ReadAllLines(Path.Combine(cartella, ProductLink.FILE_COMANDI))(0))
+                menuSoggetti.Tag = soggetti.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells("CF").Value.ToString = "BNCLRA80A41F205X")
+                inviaSoggetto.Invoke(frm, {menuSoggetti, New ToolStripItemClickedEventArgs(voceSoggetti)})
+                Assert.Equal("Accertamento,5,BNCLRA80A41F205X,BIANCHI,,LAURA,,,,,,,,,", IO.File.ReadAllLines(Path.Combine(cartella, ProductLink.FILE_COMANDI))(0))
             End Using
 
-            ' Quattordici valori: modulo, soggetto e fabbricato selezionato.
-            Assert.Equal("Accertamento,5,01234567890,BOTTEGA ESEMPIO SRL,,,,12,346,,3,PIAZZA DEL POPOLO 2,,C01,",
-                         IO.File.ReadAllLines(Path.Combine(cartella, ProductLink.FILE_COMANDI))(0))
         Finally
             chiave.DeleteValue("LinkGedat", False)
             If precedente IsNot Nothing Then chiave.SetValue("LinkGedat", precedente)
@@ -227,6 +248,7 @@ Public Class EsploraTest
         Call New Planimetrie().EseguiImport(Path.GetDirectoryName(flusso), flusso)
         Dim elenco As DataTable = Planimetrie.Ricerca("", "12", "345", "1")
         Assert.Equal({"PLN0001001"}, Colonna(elenco, "NomeFile"))
+        Assert.Equal(0, Planimetrie.Ricerca("A", "12", "345", "1").Rows.Count)
         Dim idFlusso As String = elenco.Rows(0)("fIDImport").ToString
 
         ' Il visualizzatore di Windows si cerca sul PATH: qui uno script che annota gli argomenti ricevuti.

@@ -71,6 +71,20 @@ Public Class ImportTest
     End Sub
 
     <Fact>
+    Public Sub DatiMetrici_InserimentoFallito_NonLasciaNullaDelFlusso()
+        DatabaseDiProva.NuovoDatabase()
+        ' Senza la tabella Pf l'inserimento si ferma a metà file, dopo DatiRichiesta e Uiu.
+        Dichiarazioni.DB.ExecQry("DROP TABLE Pf")
+        Dim file As String = FileDati("DatiMetriciTarsu.xml")
+        Assert.ThrowsAny(Of Exception)(Sub() TarsuImport.EseguiImport(file))
+        Assert.ThrowsAny(Of Exception)(Sub() TaresImport.EseguiImport(FileDati("DatiMetriciTares.xml")))
+        Assert.Equal(0, Conta("DatiRichiesta"))
+        Assert.Equal(0, Conta("Uiu"))
+        Dim id As String = "", mess As String = ""
+        Assert.Equal(TarsuImport.StatoControllo.Ok, TarsuImport.ControllaFile(id, file, mess))
+    End Sub
+
+    <Fact>
     Public Sub FileNonDatiMetrici_NonImportabileConMotivo()
         DatabaseDiProva.NuovoDatabase()
         Dim file As String = FileDati("NonDatiMetrici.xml")

@@ -1,5 +1,6 @@
 Imports System.IO
 Imports Orm.Data
+Imports System.Windows.Forms
 Imports Tarsu
 Imports Xunit
 
@@ -41,8 +42,27 @@ Public Class ProgrammaTest
         Dim campo As New InfoField("Data", InfoField.Tipo.DataAAAAMMGG, 0, 0)
         Assert.Equal("'15/04/2013'", campo.FormattaValoreDB("20130415"))
         Assert.Equal("#2013/04/15#", campo.FormattaValoreDB("20130415", True))
+        ' Otto zeri: data mancante.
+        Assert.Equal("NULL", campo.FormattaValoreDB("00000000"))
         campo.TipoDato = InfoField.Tipo.Data
         Assert.Equal("'15/04/2013'", campo.FormattaValoreDB("15.04.2013 10:30"))
+    End Sub
+
+    <Fact>
+    Public Sub ImportiConPocheCifre_DecimaliCompletatiConZeri()
+        Assert.Equal("0.05", New InfoField("Importo", InfoField.Tipo.NumericoIIIIIIIDD, 0, 0).FormattaValoreDB("005"))
+        Assert.Equal("0.045", New InfoField("Importo", InfoField.Tipo.NumericoIIIIIIIDDD, 1, 4).OttieniValoreDB("X0045"))
+    End Sub
+
+    <Fact>
+    Public Sub EsportaGrigliaHtml_RigaNuovaECelleVuote()
+        Using grd As New DataGridView
+            grd.Columns.Add("CF", "Cod. Fisc")
+            grd.Columns.Add("Nome", "Nome")
+            grd.Rows.Add("RSSMRA", Nothing)
+            Dim testo As String = IO.File.ReadAllText(Fn.EsportaGrigliaHtml(grd, "griglia.html", "Soggetti"))
+            Assert.Contains("<td>RSSMRA</td>", testo)
+        End Using
     End Sub
 
     <Fact>

@@ -162,6 +162,7 @@ Public Class Docfa
             myProcess.StartInfo.FileName = nomeBat
             myProcess.StartInfo.WindowStyle = ProcessWindowStyle.Hidden
             myProcess.Start()
+            myProcess.Dispose()
 
         End If
     End Sub
@@ -186,6 +187,7 @@ Public Class Docfa
         visualizzatoreControllato.StartInfo.Verb = "open"
 
         visualizzatoreControllato.Start()
+        visualizzatoreControllato.Dispose()
 
     End Sub
 

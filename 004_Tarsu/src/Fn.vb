@@ -19,7 +19,7 @@ Public Class Fn
         Dim data As String
         ' The time comes from the database server, not the local clock. The first 10 characters
         ' are the dd/mm/yyyy part that Breve returns.
-        DB.ExecQry("SELECT DATE_FORMAT(NOW(),'%d/%m/%Y %h:%i:%s')", tbl)
+        DB.ExecQry("SELECT DATE_FORMAT(NOW(),'%d/%m/%Y %H:%i:%s')", tbl)
         data = tbl.Rows(0)(0).ToString
         If tipo = TipoData.Breve Then
             Return data.Substring(0, 10)
@@ -285,6 +285,7 @@ Public Class Fn
         Dim wr As IO.StreamWriter
         ' CreateText overwrites an existing file with the same name.
         wr = IO.File.CreateText(IO.Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly.Location) & "\Temp\" & nome)
+        Try
         wr.WriteLine("<html>")
         wr.WriteLine("<head>")
         wr.WriteLine("</head>")
@@ -306,7 +307,7 @@ Public Class Fn
             ' cells are looked up by column Name.
             For Each col As DataGridViewColumn In grd.Columns
                 If col.Visible Then
-                    wr.WriteLine("<td>" & riga.Cells(col.Name).Value.ToString & "</td>")
+                    wr.WriteLine("<td>" & Convert.ToString(riga.Cells(col.Name).Value) & "</td>")
                 End If
             Next
             wr.WriteLine("</tr>")
@@ -315,7 +316,9 @@ Public Class Fn
 
         wr.WriteLine("</body>")
         wr.WriteLine("</html>")
-        wr.Close()
+        Finally
+            wr.Close()
+        End Try
         Return IO.Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly.Location) & "\Temp\" & nome
     End Function
 

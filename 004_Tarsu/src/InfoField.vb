@@ -177,11 +177,12 @@ Public Class InfoField
                 Return DB.fNum(val)
             Case Tipo.NumericoIIIIIIIDD
                 If RimuoviZeroIniziali Then
-                    ' The padding guarantees at least three digits before the split. For example,
-                    ' "5" becomes "005" and then "0.05".
-                    val = Fn.RimuoviZeroIniziale(val).PadLeft(3, "0"c)
+                    val = Fn.RimuoviZeroIniziale(val)
                 End If
                 If val <> "" Then
+                    ' The padding guarantees at least three digits before the split. For example,
+                    ' "5" becomes "005" and then "0.05"; an empty value stays empty.
+                    val = val.PadLeft(3, "0"c)
                     ' The last two digits become the decimals, so "12345" becomes "123.45".
                     val = val.Substring(0, val.Length - 2) & "." & val.Substring(val.Length - 2, 2)
                 End If
@@ -191,6 +192,7 @@ Public Class InfoField
                     val = Fn.RimuoviZeroIniziale(val)
                 End If
                 If val <> "" Then
+                    val = val.PadLeft(4, "0"c)
                     val = val.Substring(0, val.Length - 3) & "." & val.Substring(val.Length - 3, 3)
                 End If
                 Return DB.fNum(val)
@@ -249,7 +251,7 @@ Public Class InfoField
                     Return DB.fDate(val)
                 End If
             Case Tipo.DataAAAAMMGG
-                If val = "000000" Then
+                If val = "00000000" Then
                     val = ""
                 End If
                 If val <> "" Then
@@ -307,6 +309,7 @@ Public Class InfoField
                     val = Fn.RimuoviZeroIniziale(val)
                 End If
                 If val <> "" Then
+                    val = val.PadLeft(3, "0"c)
                     val = val.Substring(0, val.Length - 2) & "." & val.Substring(val.Length - 2, 2)
                 End If
                 Return DB.fNum(val)

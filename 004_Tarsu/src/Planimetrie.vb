@@ -144,6 +144,7 @@ Public Class Planimetrie
         sql = "  SELECT IDPlanimetria,fIDImport,Comune,Identificativo,NomeFile,"
         sql &= DB.Concat(DB.fStr(LicenseManager.ProductConfiguration.Current.PathFile & "\ArchivioPlanimetrie\"), "fIDImport", "'\'", "NomeFile", DB.fStr("." & "1".PadLeft(3, "0"c))) & " AS PercorsoFile"
         sql &= " FROM CAT_Planimetrie WHERE 1=1 "
+        sql &= " AND Sezione=" & DB.fStr(sezione)
         sql &= " AND Foglio=" & DB.fStr(foglio)
         sql &= " AND Numero=" & DB.fStr(numero)
         sql &= " AND Subalterno=" & DB.fStr(subalterno)
@@ -179,6 +180,7 @@ Public Class Planimetrie
             visualizzatoreControllato.StartInfo.Verb = "open"
 
             visualizzatoreControllato.Start()
+            visualizzatoreControllato.Dispose()
         End If
     End Sub
 
@@ -229,7 +231,7 @@ Public Class Planimetrie
             fileDestinazione = sfd.FileName
 
             If Not System.IO.File.Exists(fileTiffPlanimetrico) Then Throw New Exception("File planimetrico " & fileTiffPlanimetrico & " non trovato")
-            System.IO.File.Copy(fileTiffPlanimetrico, fileDestinazione)
+            System.IO.File.Copy(fileTiffPlanimetrico, fileDestinazione, True)
         End If
     End Sub
 #End Region

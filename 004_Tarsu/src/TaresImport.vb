@@ -72,6 +72,9 @@ Public Class TaresImport
         connessione.Open()
         command = New OdbcCommand()
         command.Connection = connessione
+        ' The whole file goes in one transaction, so a failed insert leaves nothing of it.
+        command.Transaction = connessione.BeginTransaction
+        Try
         For Each mytableOrigin In myds.Tables
             ' Each file table and column name must match a database table and column. IDImport
             ' always goes in first.
@@ -134,10 +137,16 @@ Public Class TaresImport
 
         'fine incrocio banca dati catastale!
         command.CommandText = "UPDATE DatiRichiesta SET fIDTipoImport=2 WHERE IDImport=" & DB.fNum(IDImportRichiesta)
-        ' If any insert throws, the resets and this type mark are skipped, and rows already
-        ' inserted stay.
+        ' If any insert throws, the resets and this type mark are skipped, and the rows already
+        ' inserted are rolled back.
         command.ExecuteNonQuery()
+        command.Transaction.Commit()
+        Catch
+            command.Transaction.Rollback()
+            Throw
+        Finally
         connessione.Close()
+        End Try
     End Sub
 
 End Class

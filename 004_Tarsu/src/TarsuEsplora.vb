@@ -603,7 +603,8 @@ Public Class TarsuEsplora
         ' Slashes are removed, so 01/02/1980 is compared as 01021980.
         Sql += " AND Pf.DataNascita = " & DB.fStr(datNas.Replace("/", ""))
         Sql += " AND Pf.Comune= " & DB.fStr(comNascSed)
-        Sql += " AND Pf.Sesso=" & DB.fNum(sesso)
+        ' An empty sex is tested with IS NULL, as in SoggettiOttieniUiuId.
+        Sql += " AND Pf.Sesso" & IIf(sesso = "", " IS NULL ", "=" & DB.fNum(sesso))
 
         Sql += " UNION " & _
          " SELECT DISTINCT '1' AS FlagGiuridica,'Persona Giuridica' AS TipoPersona,Pnf.CF,Pnf.Denominazione, " & _

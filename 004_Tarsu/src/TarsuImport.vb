@@ -58,11 +58,14 @@ Public Class TarsuImport
 
 		Dim cmd As New OdbcCommand
 		cmd.Connection = connessione
+		'tutto il file in una transazione: se una riga non entra, non resta nulla del flusso
+		cmd.Transaction = connessione.BeginTransaction
 
 		'Variabili x costruire i comandi coi parametri'
 		Dim strCampi As String
 		Dim strValori As String
 
+		Try
 		For Each tabella As DataTable In ds.Tables
 			strCampi = "INSERT INTO " & tabella.TableName & "(IDImport"
 			For Each colonna As DataColumn In tabella.Columns
@@ -125,8 +128,13 @@ Public Class TarsuImport
 		'imposto nella tabella datiRichiesta "Aggiornamenti"
 		cmd.CommandText = "UPDATE DatiRichiesta SET fIDTipoImport=1 WHERE IDImport=" & DB.fNum(MaxIDImport)
 		cmd.ExecuteNonQuery()
-
+		cmd.Transaction.Commit()
+		Catch
+			cmd.Transaction.Rollback()
+			Throw
+		Finally
 		connessione.Close()
+		End Try
 
 	End Sub
 

@@ -34,7 +34,7 @@ Partial Public Class frmEsploraTarsu
 
         ' The window opens modally over the owner once the filters are filled in, and the owner is
         ' brought forward first.
-        Me.ShowDialog(own)
+        Return Me.ShowDialog(own)
 
     End Function
 

@@ -170,6 +170,7 @@ Partial Public Class frmEsploraTarsu
             frmEsportCSV.DatiExport = grdFabbricati.DataSource
             frmEsportCSV.TipoEsportDati = frmEsportCSV.TipoEsport.Fabbricati
             frmEsportCSV.ShowDialog()
+            frmEsportCSV.Dispose()
         Else
             MessageBox.Show("Fare click sul pulsante Cerca per caricare i dati da esportare", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -188,6 +189,7 @@ Partial Public Class frmEsploraTarsu
             ' The document is loaded before the modal dialog opens.
             frmStampaDocumento.VisualizzaDocumento()
             frmStampaDocumento.ShowDialog()
+            frmStampaDocumento.Dispose()
         Else
             MessageBox.Show("Selezionare un fabbricato", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -206,6 +208,7 @@ Partial Public Class frmEsploraTarsu
             frmStampaDocumento.NomeFile = mgrEsplora.SoggettoStampaDettaglio(grdSoggetti.SelectedRows(0).Cells("FlagGiuridica").Value.ToString = "1", grdSoggetti.SelectedRows(0).Cells("CF").Value.ToString, grdSoggetti.SelectedRows(0).Cells("Denominazione").Value.ToString, grdSoggetti.SelectedRows(0).Cells("Nome").Value.ToString, grdSoggetti.SelectedRows(0).Cells("CodiceSesso").Value.ToString, grdSoggetti.SelectedRows(0).Cells("DataNascita").Value.ToString, grdSoggetti.SelectedRows(0).Cells("CodiceComune").Value.ToString)
             frmStampaDocumento.VisualizzaDocumento()
             frmStampaDocumento.ShowDialog()
+            frmStampaDocumento.Dispose()
         Else
             MessageBox.Show("Selezionare un soggetto", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -221,6 +224,7 @@ Partial Public Class frmEsploraTarsu
             frmEsportCSV.DatiExport = grdSoggetti.DataSource
             frmEsportCSV.TipoEsportDati = frmEsportCSV.TipoEsport.Soggetti
             frmEsportCSV.ShowDialog()
+            frmEsportCSV.Dispose()
         Else
             MessageBox.Show("Fare click sul pulsante Cerca per caricare i dati da esportare", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -273,6 +277,7 @@ Partial Public Class frmEsploraTarsu
                 End With
                 'Visualizzazione docfa
                 frmDocfa.ShowDialog()
+                frmDocfa.Dispose()
             End If
         End If
         'Apertura Form PlanimetriaDocfa se il click è sul pulsante
@@ -291,6 +296,7 @@ Partial Public Class frmEsploraTarsu
                 End With
                 'Visualizzazione PlanimetriaDocfa
                 frmPlanimetrie.ShowDialog()
+                frmPlanimetrie.Dispose()
             End If
         End If
     End Sub
@@ -316,6 +322,7 @@ Partial Public Class frmEsploraTarsu
                 End With
                 'Visualizzazione docfa
                 frmDocfa.ShowDialog()
+                frmDocfa.Dispose()
             End If
         End If
         'Apertura Form PlanimetriaDocfa se il click è sul pulsante
@@ -334,6 +341,7 @@ Partial Public Class frmEsploraTarsu
                 End With
                 'Visualizzazione PlanimetriaDocfa
                 frmPlanimetrie.ShowDialog()
+                frmPlanimetrie.Dispose()
             End If
         End If
 
@@ -448,14 +456,17 @@ Partial Public Class frmEsploraTarsu
                     Azione.Parametri.Add(Me.ctxMenuSoggetti.Tag.Cells("Nome").Value.ToString)
                     ' A soggetto can be sent without one of its buildings having been selected. In
                     ' that case the building slots become empty strings, keeping the count at 14.
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString, ""))
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Foglio").Value.ToString, ""))
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Numero").Value.ToString, ""))
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Denominatore").Value.ToString, ""))
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Sub").Value.ToString, ""))
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("IndirizzoFabbricato").Value.ToString, ""))
+                    ' The buildings shown belong to the selected soggetto, so they are sent only
+                    ' when the right-clicked row is that one.
+                    Dim conFabbricato As Boolean = grdSoggettiFabbricati.SelectedRows.Count > 0 AndAlso Me.ctxMenuSoggetti.Tag.Selected
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString, ""))
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Foglio").Value.ToString, ""))
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Numero").Value.ToString, ""))
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Denominatore").Value.ToString, ""))
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Sub").Value.ToString, ""))
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("IndirizzoFabbricato").Value.ToString, ""))
                     Azione.Parametri.Add("")
-                    Azione.Parametri.Add(If(grdSoggettiFabbricati.SelectedRows.Count > 0, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Categoria").Value.ToString, ""))
+                    Azione.Parametri.Add(If(conFabbricato, Me.grdSoggettiFabbricati.SelectedRows(0).Cells("Categoria").Value.ToString, ""))
                     Azione.Parametri.Add("")
             End Select
             ProductLink.SendAction(ProductInfo.ProductType.Gedat, Azione, Sicurezza.Username, Sicurezza.Password)

@@ -23,10 +23,10 @@ Partial Public Class frmEsploraTarsu
                     ' The list is positional, 14 entries in all: every slot keeps its place, so ""
                     ' fills the values not sent.
                     ag.Parametri.Add("5") 'ID Modulo
-                    ag.Parametri.Add(ctxMenuSoggettiCointestatari.Tag.Cells("CF").Value.ToString) 'Cognome
-                    ag.Parametri.Add(ctxMenuSoggettiCointestatari.Tag.Cells("Denominazione").Value.ToString) 'Nome
-                    ag.Parametri.Add("") 'Data di nascita
-                    ag.Parametri.Add(ctxMenuSoggettiCointestatari.Tag.Cells("Nome").Value.ToString) 'Comune nascita
+                    ag.Parametri.Add(ctxMenuSoggettiCointestatari.Tag.Cells("CF").Value.ToString) 'Codice fiscale
+                    ag.Parametri.Add(ctxMenuSoggettiCointestatari.Tag.Cells("Denominazione").Value.ToString) 'Cognome o denominazione
+                    ag.Parametri.Add("")
+                    ag.Parametri.Add(ctxMenuSoggettiCointestatari.Tag.Cells("Nome").Value.ToString) 'Nome
                     ' Needs a selected building row; with none, SelectedRows(0) throws. A DBNull
                     ' cell becomes "", while a Nothing value throws.
                     ag.Parametri.Add(grdSoggettiFabbricati.SelectedRows(0).Cells("SezUrb").Value.ToString) 'Sezione urbana
@@ -47,7 +47,7 @@ Partial Public Class frmEsploraTarsu
 
         Catch ex As Exception
             ' Any failure, from a missing cell to the send itself, ends here as a warning.
-            ctxMenuSoggetti.Hide()
+            ctxMenuSoggettiCointestatari.Hide()
             MessageBox.Show(ex.Message, "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 

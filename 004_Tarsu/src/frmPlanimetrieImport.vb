@@ -216,6 +216,7 @@ Public Class frmPlanimetrieImport
         If elem.IDImport = "" Then
           AggiornaImportato(elem.Path, elem.NomeFile, -1, "Import in corso...")
           'eseguo l'import del file 
+          RemoveHandler Me.myImmobFantasma.MessaggioImport, AddressOf Import_MessaggioImport
           AddHandler Me.myImmobFantasma.MessaggioImport, AddressOf Import_MessaggioImport
 
           Me.myImmobFantasma.EseguiImport(elem.Path, elem.NomeFile)

@@ -113,7 +113,7 @@ Public Class frmSincronizzaDatiMetriciDocfa
             pbarStatoIncroci.Maximum = max
             pbarStatoIncroci.Value = corrente
             pbarStatoIncroci.Refresh()
-            lblPercentuale.Text = Fn.FormattaVirgola(Math.Round(corrente / max * 100, 2).ToString) & " %"
+            lblPercentuale.Text = Fn.FormattaVirgola(Math.Round(If(max = 0, 1, corrente / max) * 100, 2).ToString) & " %"
             lblDescrizione.Text = descrizione
             lblDescrizione.Refresh()
 
