@@ -15,12 +15,16 @@ Public Class OperationsTest
     Private ReadOnly radice As String = Path.Combine(Path.GetTempPath(), "TarsuOperationsTest_" & Guid.NewGuid().ToString("N"))
     Private ReadOnly dati As String = Path.Combine(radice, "Dati")
     Private ReadOnly zip As String = Path.Combine(radice, "copia.zip")
-    Private ReadOnly chiave As RegistryKey
+    ''' <summary>Aperta a ogni uso: Operations chiude la propria chiave, e sotto Mono questo invalida le altre aperte sullo stesso percorso.</summary>
+    Private ReadOnly Property chiave As RegistryKey
+        Get
+            Return Registry.CurrentUser.CreateSubKey(ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.LeggiTarsu).PathConfig)
+        End Get
+    End Property
     Private ReadOnly nomeDatabasePrecedente As Object
 
     Public Sub New()
         Directory.CreateDirectory(Path.Combine(dati, "ArchivioPlanimetrie", "1"))
-        chiave = Registry.CurrentUser.CreateSubKey(ProductSettings.Current.GetProductInfo(ProductInfo.ProductType.LeggiTarsu).PathConfig)
         nomeDatabasePrecedente = chiave.GetValue("NomeDatabase")
         chiave.SetValue("NomeDatabase", Path.Combine(dati, "Tarsu.mdb"))
     End Sub
@@ -78,6 +82,44 @@ Public Class OperationsTest
 
         Assert.False(File.Exists(fuori))
         Assert.Equal("Tarsu.mdb", File.ReadAllText(Dato("Tarsu.mdb")))
+    End Sub
+
+    ''' <summary>RestoreAll non ripristina i file rimasti nella cartella temporanea da un ripristino precedente.</summary>
+    <Fact>
+    Public Sub RestoreAll_IgnoraFileDiEstrazioniPrecedenti()
+        File.WriteAllText(Dato("Tarsu.mdb"), "db vecchio")
+        Dim op As New Operations()
+        op.Backup(ProductInfo.ProductType.LeggiTarsu, zip)
+        op.Restore(ProductInfo.ProductType.LeggiTarsu, zip)
+        File.Delete(Dato("Tarsu.mdb"))
+        File.WriteAllText(Dato("ArchivioPlanimetrie/1/a.tif"), "planimetria")
+        op.Backup(ProductInfo.ProductType.LeggiTarsu, zip)
+
+        File.WriteAllText(Dato("Tarsu.mdb"), "db attuale")
+        op.RestoreAll(zip)
+        Assert.Equal("db attuale", File.ReadAllText(Dato("Tarsu.mdb")))
+    End Sub
+
+    ''' <summary>Un prodotto senza "NomeDatabase" si salta: BackupAll termina e RestoreAll non scrive nella radice.</summary>
+    <Fact>
+    Public Sub BackupAll_RestoreAll_SaltanoProdottoNonConfigurato()
+        File.WriteAllText(Dato("Tarsu.mdb"), "db")
+        Dim op As New Operations()
+        op.Backup(ProductInfo.ProductType.LeggiTarsu, zip)
+        chiave.DeleteValue("NomeDatabase")
+        Dim tutti = Path.Combine(radice, "tutti.zip")
+
+        op.BackupAll(tutti)
+        Using z As New ZipFile(tutti)
+            Assert.DoesNotContain("Tarsu.mdb", z.Cast(Of ZipEntry).Select(Function(v) v.Name))
+        End Using
+        Dim fuori = Path.Combine(Path.GetPathRoot(dati), "Tarsu.mdb")
+        Try
+            op.RestoreAll(zip)
+            Assert.False(File.Exists(fuori))
+        Finally
+            File.Delete(fuori)
+        End Try
     End Sub
 
 End Class

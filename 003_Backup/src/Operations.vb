@@ -17,26 +17,28 @@ Public Class Operations
     End Sub
 
     Public Sub Backup(ByVal product As ProductInfo.ProductType, ByVal backupDestPath As String)
-        Dim fsOut As FileStream = File.Create(backupDestPath)
-        Dim zipStream = New Zip.ZipOutputStream(fsOut)
-        zipStream.SetLevel(3)
-        'Compressione di tutte le cartelle
-        BackupProductFiles(product, zipStream)
-        ' With IsStreamOwner set, Close also closes fsOut, so the archive file is released.
-        zipStream.IsStreamOwner = True
-        zipStream.Close()
+        Using fsOut As FileStream = File.Create(backupDestPath)
+            Dim zipStream = New Zip.ZipOutputStream(fsOut)
+            zipStream.SetLevel(3)
+            'Compressione di tutte le cartelle
+            BackupProductFiles(product, zipStream)
+            ' With IsStreamOwner set, Close also closes fsOut, so the archive file is released.
+            zipStream.IsStreamOwner = True
+            zipStream.Close()
+        End Using
     End Sub
 
     Public Sub BackupAll(ByVal backupDestPath As String)
-        Dim fsOut As FileStream = File.Create(backupDestPath)
-        Dim zipStream = New Zip.ZipOutputStream(fsOut)
-        zipStream.SetLevel(3)
-        'Compressione di tutte le cartelle
-        For Each pType In [Enum].GetValues(GetType(ProductInfo.ProductType))
-            BackupProductFiles(pType, zipStream)
-        Next
-        zipStream.IsStreamOwner = True
-        zipStream.Close()
+        Using fsOut As FileStream = File.Create(backupDestPath)
+            Dim zipStream = New Zip.ZipOutputStream(fsOut)
+            zipStream.SetLevel(3)
+            'Compressione di tutte le cartelle
+            For Each pType In [Enum].GetValues(GetType(ProductInfo.ProductType))
+                BackupProductFiles(pType, zipStream)
+            Next
+            zipStream.IsStreamOwner = True
+            zipStream.Close()
+        End Using
     End Sub
 
     Private Sub BackupProductFiles(ByVal product As ProductInfo.ProductType, ByVal zipStream As ZipOutputStream)
@@ -48,8 +50,10 @@ Public Class Operations
         Dim prodKeyCurrent As Microsoft.Win32.RegistryKey = Registry.CurrentUser.CreateSubKey(prodInfo.PathConfig)
 
         ' The data folder is the folder holding the file named in the per-user "NomeDatabase"
-        ' value.
+        ' value. A product without that value has never been configured, so it is skipped.
         Dim currentPath As String = Path.GetDirectoryName(CStr(prodKeyCurrent.GetValue("NomeDatabase")))
+        prodKeyCurrent.Close()
+        If currentPath Is Nothing Then Exit Sub
 
         ' BackupFiles holds "type|name" entries separated by "*". The type is matched against
         ' BackupTypes, so 1 is a single file and 2 is a folder.
@@ -85,6 +89,10 @@ Public Class Operations
     End Sub
 
     Public Sub RestoreAll(ByVal backupSrcPath As String)
+        'Pulizia cartella temporanea
+        If Directory.Exists(_outputTempFolder) Then
+            Directory.Delete(_outputTempFolder, True)
+        End If
         ExtractZipFile(backupSrcPath, _outputTempFolder)
         For Each pType In [Enum].GetValues(GetType(ProductInfo.ProductType))
             RestoreProductFiles(pType)
@@ -98,6 +106,8 @@ Public Class Operations
         Dim prodKeyCurrent As Microsoft.Win32.RegistryKey = Registry.CurrentUser.CreateSubKey(prodInfo.PathConfig)
 
         Dim currentPath As String = Path.GetDirectoryName(CStr(prodKeyCurrent.GetValue("NomeDatabase")))
+        prodKeyCurrent.Close()
+        If currentPath Is Nothing Then Exit Sub
 
         filesList = prodInfo.BackupFiles.Split("*")
         For Each fileEntry In filesList
