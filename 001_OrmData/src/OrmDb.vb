@@ -105,13 +105,17 @@ Public Class OrmDb
             Case SqlDialetto.Access
                 Dim conn As New OdbcConnection(StringaConnessione())
                 conn.Open()
-                Dim tbl As DataTable = conn.GetSchema(tipoOggetto)
-                If nomeCampoFiltrare = "" Then
-                    Return tbl
-                End If
-                Dim dv As New DataView(tbl)
-                dv.RowFilter = nomeCampoFiltrare & "=" & valoreCampoFiltrare
-                Return dv.ToTable
+                Try
+                    Dim tbl As DataTable = conn.GetSchema(tipoOggetto)
+                    If nomeCampoFiltrare = "" Then
+                        Return tbl
+                    End If
+                    Dim dv As New DataView(tbl)
+                    dv.RowFilter = nomeCampoFiltrare & "=" & valoreCampoFiltrare
+                    Return dv.ToTable
+                Finally
+                    conn.Close()
+                End Try
             Case SqlDialetto.Mysql
                 Throw New NotImplementedException
             Case SqlDialetto.Oracle
@@ -119,13 +123,17 @@ Public Class OrmDb
             Case SqlDialetto.SQLServer
                 Dim conn As New SqlConnection(StringaConnessione())
                 conn.Open()
-                Dim tbl As DataTable = conn.GetSchema(tipoOggetto)
-                If nomeCampoFiltrare = "" Then
-                    Return tbl
-                End If
-                Dim dv As New DataView(tbl)
-                dv.RowFilter = nomeCampoFiltrare & "=" & valoreCampoFiltrare
-                Return dv.ToTable
+                Try
+                    Dim tbl As DataTable = conn.GetSchema(tipoOggetto)
+                    If nomeCampoFiltrare = "" Then
+                        Return tbl
+                    End If
+                    Dim dv As New DataView(tbl)
+                    dv.RowFilter = nomeCampoFiltrare & "=" & valoreCampoFiltrare
+                    Return dv.ToTable
+                Finally
+                    conn.Close()
+                End Try
             Case Else
                 Throw New NotImplementedException
         End Select
@@ -165,7 +173,7 @@ Public Class OrmDb
             Case SqlDialetto.Access
                 Return valore
             Case SqlDialetto.SQLServer
-                Return IIf(IsNumeric(valore), fCnLng(valore), Interaction.IIf(desc, "-9223372036854775807", "9223372036854775807")) & "," & valore & Interaction.IIf(desc, " DESC", "")
+                Return IIf(IsNumeric(valore), fCnLng(valore), Interaction.IIf(desc, "-9223372036854775807", "9223372036854775807")) & Interaction.IIf(desc, " DESC", "") & "," & valore & Interaction.IIf(desc, " DESC", "")
             Case Else
                 Throw New NotImplementedException
         End Select
@@ -200,15 +208,15 @@ Public Class OrmDb
     End Function
     Public Function fPad(ByVal campo As String, ByVal lunghezza As Integer, Optional ByVal right As Boolean = False) As String
         If right Then
-            campo = Concat(campo, "".PadRight(lunghezza, "0"c))
+            campo = Concat(campo, "'" & "".PadRight(lunghezza, "0"c) & "'")
         Else
-            campo = Concat("".PadRight(lunghezza, "0"c), campo)
+            campo = Concat("'" & "".PadRight(lunghezza, "0"c) & "'", campo)
         End If
         Select Case TipoDialettoSQL
             Case SqlDialetto.Access
-                Return " RIGHT(" & campo & "," & lunghezza.ToString & ")"
+                Return If(right, " LEFT(", " RIGHT(") & campo & "," & lunghezza.ToString & ")"
             Case SqlDialetto.SQLServer
-                Return " RIGHT(" & campo & "," & lunghezza.ToString & ")"
+                Return If(right, " LEFT(", " RIGHT(") & campo & "," & lunghezza.ToString & ")"
             Case Else
                 Throw New NotImplementedException
         End Select
@@ -508,20 +516,26 @@ Public Class OrmDb
                 Dim conn As New OdbcConnection(StringaConnessione())
                 Dim comm As OdbcCommand
                 conn.Open()
-                comm = New OdbcCommand(sql, conn)
-                comm.CommandTimeout = MAX_TIMEOUT_SQL
-                comm.ExecuteNonQuery()
-                conn.Close()
+                Try
+                    comm = New OdbcCommand(sql, conn)
+                    comm.CommandTimeout = MAX_TIMEOUT_SQL
+                    comm.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
             Case SqlDialetto.Mysql
             Case SqlDialetto.Oracle
             Case SqlDialetto.SQLServer
                 Dim conn As New SqlConnection(StringaConnessione())
                 Dim comm As SqlCommand
                 conn.Open()
-                comm = New SqlCommand(sql, conn)
-                comm.CommandTimeout = MAX_TIMEOUT_SQL
-                comm.ExecuteNonQuery()
-                conn.Close()
+                Try
+                    comm = New SqlCommand(sql, conn)
+                    comm.CommandTimeout = MAX_TIMEOUT_SQL
+                    comm.ExecuteNonQuery()
+                Finally
+                    conn.Close()
+                End Try
 
         End Select
     End Sub
@@ -560,9 +574,12 @@ Public Class OrmDb
                 If connessioneUtilizzare Is Nothing Then
                     Dim conn As New OdbcConnection(StringaConnessione())
                     conn.Open()
-                    Dim da As New OdbcDataAdapter(sql, conn)
-                    da.Fill(tbl)
-                    conn.Close()
+                    Try
+                        Dim da As New OdbcDataAdapter(sql, conn)
+                        da.Fill(tbl)
+                    Finally
+                        conn.Close()
+                    End Try
                 Else
                     Dim da As New OdbcDataAdapter(sql, connessioneUtilizzare)
                     da.SelectCommand.Transaction = transazioneUtilizzare
@@ -574,10 +591,13 @@ Public Class OrmDb
                 If connessioneUtilizzare Is Nothing Then
                     Dim conn As New SqlConnection(StringaConnessione())
                     conn.Open()
-                    Dim da As New SqlDataAdapter(sql, conn)
-                    da.SelectCommand.CommandTimeout = MAX_TIMEOUT_SQL
-                    da.Fill(tbl)
-                    conn.Close()
+                    Try
+                        Dim da As New SqlDataAdapter(sql, conn)
+                        da.SelectCommand.CommandTimeout = MAX_TIMEOUT_SQL
+                        da.Fill(tbl)
+                    Finally
+                        conn.Close()
+                    End Try
                 Else
                     Dim da As New SqlDataAdapter(sql, connessioneUtilizzare)
                     da.SelectCommand.Transaction = transazioneUtilizzare
@@ -849,9 +869,12 @@ Public Class OrmDb
                 Dim cnn As New OdbcConnection(StringaConnessione)
                 Dim schema As New DataTable
                 cnn.Open()
-                schema = cnn.GetSchema("Tables")
+                Try
+                    schema = cnn.GetSchema("Tables")
+                Finally
+                    cnn.Close()
+                End Try
                 Dim dv As New DataView(schema, "TABLE_TYPE = 'TABLE'", "", DataViewRowState.CurrentRows)
-                cnn.Close()
                 dv.Sort = "TABLE_NAME"
                 result = dv.ToTable()
                 Return result
@@ -859,9 +882,12 @@ Public Class OrmDb
                 Dim cnn As New SqlConnection(StringaConnessione)
                 Dim schema As New DataTable
                 cnn.Open()
-                schema = cnn.GetSchema("tables")
+                Try
+                    schema = cnn.GetSchema("tables")
+                Finally
+                    cnn.Close()
+                End Try
                 Dim dv As New DataView(schema, "TABLE_TYPE = 'BASE TABLE'", "", DataViewRowState.CurrentRows)
-                cnn.Close()
                 dv.Sort = "TABLE_NAME"
                 result = dv.ToTable()
                 Return result
@@ -882,20 +908,26 @@ Public Class OrmDb
                 If connessioneUtilizzare Is Nothing Then
                     Dim conn As New OdbcConnection(StringaConnessione())
                     conn.Open()
-                    Dim da As New OdbcDataAdapter(sql, conn)
-                    da.FillSchema(tbl, SchemaType.Source)
-                    conn.Close()
+                    Try
+                        Dim da As New OdbcDataAdapter(sql, conn)
+                        da.FillSchema(tbl, SchemaType.Source)
+                    Finally
+                        conn.Close()
+                    End Try
                 Else
                     Dim da As New OdbcDataAdapter(sql, connessioneUtilizzare)
                     da.SelectCommand.Transaction = transazioneUtilizzare
-                    da.Fill(tbl)
+                    da.FillSchema(tbl, SchemaType.Source)
                 End If
             Case SqlDialetto.SQLServer
                 Dim conn As New SqlConnection(StringaConnessione())
                 conn.Open()
-                Dim da As New SqlDataAdapter(sql, conn)
-                da.Fill(tbl)
-                conn.Close()
+                Try
+                    Dim da As New SqlDataAdapter(sql, conn)
+                    da.FillSchema(tbl, SchemaType.Source)
+                Finally
+                    conn.Close()
+                End Try
             Case Else
                 Throw New NotImplementedException("ExecQeySchema non implementato")
         End Select
@@ -927,8 +959,9 @@ Public Class OrmDb
         Select Case TipoDialettoSQL
             Case SqlDialetto.Access
                 Try
-                    Dim hk As RegistryKey = Registry.LocalMachine.CreateSubKey(ACCESS_PATH_MAX_LOCKS_PER_FILE)
-                    hk.SetValue(ACCESS_OPTION_MaxLocksPerFile, ACCESS_OPTION_MaxLocksPerFileCheangedValue)
+                    Using hk As RegistryKey = Registry.LocalMachine.CreateSubKey(ACCESS_PATH_MAX_LOCKS_PER_FILE)
+                        hk.SetValue(ACCESS_OPTION_MaxLocksPerFile, Convert.ToInt32(ACCESS_OPTION_MaxLocksPerFileCheangedValue, 16), RegistryValueKind.DWord)
+                    End Using
                 Catch ex As Exception
                 End Try
             Case Else
@@ -942,8 +975,9 @@ Public Class OrmDb
         Select Case TipoDialettoSQL
             Case SqlDialetto.Access
                 Try
-                    Dim hk As RegistryKey = Registry.LocalMachine.CreateSubKey(ACCESS_PATH_MAX_LOCKS_PER_FILE)
-                    hk.SetValue(ACCESS_OPTION_MaxLocksPerFile, ACCESS_OPTION_MaxLocksPerFileDefaultValue)
+                    Using hk As RegistryKey = Registry.LocalMachine.CreateSubKey(ACCESS_PATH_MAX_LOCKS_PER_FILE)
+                        hk.SetValue(ACCESS_OPTION_MaxLocksPerFile, Convert.ToInt32(ACCESS_OPTION_MaxLocksPerFileDefaultValue, 16), RegistryValueKind.DWord)
+                    End Using
                 Catch ex As Exception
                 End Try
             Case Else

@@ -201,57 +201,60 @@ Public MustInherit Class OrmTable
         If Connection Is Nothing Then Connection = Db.OttieniConnesione()
 
 
-        Dim Columns As String = " SELECT "
-        Dim Where As String = " WHERE "
+        Try
+            Dim Columns As String = " SELECT "
+            Dim Where As String = " WHERE "
 
-        Dim Keys = From x In item.GetType.GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0 AndAlso x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First.PrimaryKey()
+            Dim Keys = From x In item.GetType.GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0 AndAlso x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First.PrimaryKey()
 
-        'La definizione dello schema dell'oggetto deve necessariamente contenere 
-        'almeno una primary key
-        If Keys.Count = 0 Then Throw New Exception("Non esistono chiavi primarie per estrarre l'oggetto dal database")
+            'La definizione dello schema dell'oggetto deve necessariamente contenere 
+            'almeno una primary key
+            If Keys.Count = 0 Then Throw New Exception("Non esistono chiavi primarie per estrarre l'oggetto dal database")
 
-        'recupero gli attributi per definire la query
-        For Each key As Reflection.PropertyInfo In Keys
-            Dim cdAtt = key.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
-            Dim value = key.GetValue(item, Nothing)
+            'recupero gli attributi per definire la query
+            For Each key As Reflection.PropertyInfo In Keys
+                Dim cdAtt = key.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
+                Dim value = key.GetValue(item, Nothing)
 
-            Where &= cdAtt.Name() & "=" & SqlDatabaseFormatComp(value, cdAtt.ColumnType()) & " AND "
+                Where &= cdAtt.Name() & "=" & SqlDatabaseFormatComp(value, cdAtt.ColumnType()) & " AND "
 
-        Next
-        Where = Where.Substring(0, Where.Length - 4)
+            Next
+            Where = Where.Substring(0, Where.Length - 4)
 
-        Dim Columns1 = From x In Me.GetType.GetProperties() Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0
+            Dim Columns1 = From x In Me.GetType.GetProperties() Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0
 
-        For Each cc As Reflection.PropertyInfo In Columns1
-            Dim cdAtt = cc.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
+            For Each cc As Reflection.PropertyInfo In Columns1
+                Dim cdAtt = cc.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
 
-            Columns &= cdAtt.Name() & ","
-        Next
+                Columns &= cdAtt.Name() & ","
+            Next
 
-        Columns = Columns.Substring(0, Columns.Length - 1)
+            Columns = Columns.Substring(0, Columns.Length - 1)
 
-        Dim tdAtt As Object
-        tdAtt = Me.GetType().GetCustomAttributes(GetType(OrmTableDefinitionAttribute), True).First
+            Dim tdAtt As Object
+            tdAtt = Me.GetType().GetCustomAttributes(GetType(OrmTableDefinitionAttribute), True).First
 
-        Dim dt As DataTable = Nothing
+            Dim dt As DataTable = Nothing
 
-        Db.ExecQry(Columns & " FROM " & tdAtt.Name & " " & Where, dt, Connection, Transaction)
+            Db.ExecQry(Columns & " FROM " & tdAtt.Name & " " & Where, dt, Connection, Transaction)
 
-        If dt.Rows.Count = 0 Then Throw New Exception("Entità non presente nel database")
+            If dt.Rows.Count = 0 Then Throw New Exception("Entità non presente nel database")
 
-        For Each cc As Reflection.PropertyInfo In Columns1
-            Dim cdAtt = cc.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
+            For Each cc As Reflection.PropertyInfo In Columns1
+                Dim cdAtt = cc.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
 
-            Columns &= cdAtt.Name() & ","
+                Columns &= cdAtt.Name() & ","
 
-            cc.SetValue(Me, SqlFromDatabaseFormat(dt.Rows(0).Item(cdAtt.Name()), dt.Rows(0).Item(cdAtt.Name()).GetType(), cc.PropertyType()), Nothing)
-        Next
+                cc.SetValue(Me, SqlFromDatabaseFormat(dt.Rows(0).Item(cdAtt.Name()), dt.Rows(0).Item(cdAtt.Name()).GetType(), cc.PropertyType()), Nothing)
+            Next
 
-        If includeRelatedEntities Then Me.GetFromDatabaseRelatedEntities()
+            If includeRelatedEntities Then Me.GetFromDatabaseRelatedEntities()
 
-        Me.RelatedEntitiesLoaded = includeRelatedEntities
+            Me.RelatedEntitiesLoaded = includeRelatedEntities
 
-        If Not IsExternalConnection Then Connection.Close() : Connection = Nothing
+        Finally
+            If Not IsExternalConnection Then Connection.Close() : Connection = Nothing
+        End Try
 
         EntityFromDatabase = True
     End Sub
@@ -323,42 +326,45 @@ Public MustInherit Class OrmTable
         Dim IsExternalConnection As Boolean = Not Connection Is Nothing
         If Connection Is Nothing Then Connection = Db.OttieniConnesione()
 
-        If cascade Then
-            Dim RelatedEntities = From x In Me.GetType().GetProperties Where x.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True).Length > 0
+        Try
+            If cascade Then
+                Dim RelatedEntities = From x In Me.GetType().GetProperties Where x.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True).Length > 0
 
-            For Each RelatedEntitiesProperty In RelatedEntities
-                For Each RelatedEntity In RelatedEntitiesProperty.GetValue(Me, Nothing)
-                    RelatedEntity.Connection = Connection
-                    RelatedEntity.Delete(cascade)
+                For Each RelatedEntitiesProperty In RelatedEntities
+                    For Each RelatedEntity In RelatedEntitiesProperty.GetValue(Me, Nothing)
+                        RelatedEntity.Connection = Connection
+                        RelatedEntity.Delete(cascade)
+                    Next
                 Next
-            Next
-        End If
-
-        Dim Where = ""
-
-        Dim tdAtt As OrmTableDefinitionAttribute = Me.GetType().GetCustomAttributes(GetType(OrmTableDefinitionAttribute), True).First
-        Dim cdAtt As Object
-
-        Dim Columns = From x In Me.GetType().GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0
-
-        For Each col As Reflection.PropertyInfo In Columns
-            cdAtt = col.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
-
-            Dim value As Object = col.GetValue(Me, Nothing)
-
-            If cdAtt.PrimaryKey() Then
-                If value Is Nothing Then Throw New Exception("Chiave primaria per il campo " & cdAtt.Name & " del tipo " & Me.GetType().ToString() & " non specificata per l'aggiornamento")
-                Where &= cdAtt.Name & "=" & SqlDatabaseFormatComp(value, cdAtt.ColumnType) & " AND "
             End If
-        Next
 
-        If Where = "" Then Throw New Exception("Nessuna chiave primaria specificata per l'eliminazione del tipo " & Me.GetType().ToString())
+            Dim Where = ""
 
-        Where = Where.Substring(0, Where.Length - 4)
+            Dim tdAtt As OrmTableDefinitionAttribute = Me.GetType().GetCustomAttributes(GetType(OrmTableDefinitionAttribute), True).First
+            Dim cdAtt As Object
 
-        Db.ExecQry("DELETE FROM " & tdAtt.Name & " WHERE " & Where, Connection, Transaction)
+            Dim Columns = From x In Me.GetType().GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0
 
-        If Not IsExternalConnection Then Connection.Close() : Connection = Nothing
+            For Each col As Reflection.PropertyInfo In Columns
+                cdAtt = col.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
+
+                Dim value As Object = col.GetValue(Me, Nothing)
+
+                If cdAtt.PrimaryKey() Then
+                    If value Is Nothing Then Throw New Exception("Chiave primaria per il campo " & cdAtt.Name & " del tipo " & Me.GetType().ToString() & " non specificata per l'aggiornamento")
+                    Where &= cdAtt.Name & "=" & SqlDatabaseFormatComp(value, cdAtt.ColumnType) & " AND "
+                End If
+            Next
+
+            If Where = "" Then Throw New Exception("Nessuna chiave primaria specificata per l'eliminazione del tipo " & Me.GetType().ToString())
+
+            Where = Where.Substring(0, Where.Length - 4)
+
+            Db.ExecQry("DELETE FROM " & tdAtt.Name & " WHERE " & Where, Connection, Transaction)
+
+        Finally
+            If Not IsExternalConnection Then Connection.Close() : Connection = Nothing
+        End Try
     End Sub
 
 End Class
