@@ -182,6 +182,32 @@ Public Class ConfigurazioneTest
     End Sub
 
     ''' <summary>
+    ''' "Autoconfigura tutti" senza nulla da trovare sotto la cartella di ricerca: la connessione e il
+    ''' collegamento scelti con "Sfoglia..." restano salvati, non si cancellano.
+    ''' </summary>
+    <Fact>
+    Public Sub Autoconfigura_NienteDaTrovare_TieneIPercorsiScelti()
+        Dim database = NuovoFile(NuovaRadice(), "Dati/Tarsu.mdb")
+        Dim docfa = NuovoFile(NuovaRadice(), "Altrove/LeggiDocfa.mdb")
+        Dim gedat = NuovoFile(NuovaRadice(), "Altrove/Gedat.exe")
+        Imposta("NomeDatabase", database, "ConnessioneLeggiDocfa", docfa, "LinkGedat", gedat)
+        ProductConfiguration.Init()
+
+        Using f As New frmConfigureConnection
+            f.Show()
+            Clic(f, "btnAutoConfiguraTutti")
+            Assert.Equal(docfa, Riga(f).Controls("txtDatabasePath").Text)
+            Assert.Equal(docfa, chiave.GetValue("ConnessioneLeggiDocfa"))
+        End Using
+        Using f As New frmConfigureLink
+            f.Show()
+            Clic(f, "btnAutoConfiguraTutti")
+            Assert.Equal(gedat, Riga(f).Controls("txtDatabaseExe").Text)
+            Assert.Equal(gedat, chiave.GetValue("LinkGedat"))
+        End Using
+    End Sub
+
+    ''' <summary>
     ''' "Configurazione collegamento prodotti": l'eseguibile di GEDAT si cerca sotto la cartella sopra
     ''' quella del programma (qui quella dei test).
     ''' </summary>

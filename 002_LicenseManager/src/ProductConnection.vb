@@ -7,15 +7,15 @@ Imports Microsoft.Win32
 Public Class ProductConnection
 
     ''' <summary>
-    ''' The result is Nothing on any failure, including a missing registry key or a product
-    ''' absent from ProductList.
+    ''' The result is Nothing on any failure, including a product absent from ProductList. A
+    ''' missing registry key reads as nothing stored.
     ''' </summary>
     Public Shared Function GetProductConnection(ByVal pro As ProductInfo.ProductType) As String
         Try
             Dim rkHKCU As RegistryKey = Registry.CurrentUser.OpenSubKey(License.CurrentProductInfo.PathConfig)
             ' With a shared licence in use, the value name gets its Indice as a suffix, so
             ' each licence keeps its own path.
-            Dim valore As Object = rkHKCU.GetValue(ProductSettings.Current.ProductList.First(Function(p As ProductInfo) p.ProductID = pro).ConnectionRegistryName & _
+            Dim valore As Object = rkHKCU?.GetValue(ProductSettings.Current.ProductList.First(Function(p As ProductInfo) p.ProductID = pro).ConnectionRegistryName & _
                                                    If(ProductConfiguration.Current.LicenzaUtilizzata IsNot Nothing, _
                                                        ProductConfiguration.Current.LicenzaUtilizzata.Indice.ToString(), ""))
             ' When nothing is stored, the folder is searched. A path that is found is saved,

@@ -60,7 +60,7 @@ Public Class ProductLink
     Public Shared Function GetProductLink(pro As ProductInfo.ProductType) As String
         Try
             Dim reg As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(License.CurrentProductInfo.PathConfig)
-            Dim LinkProdotto = reg.GetValue(ProductSettings.Current.ProductList.First(Function(x) x.ProductID = pro).LinkRegistryName)
+            Dim LinkProdotto = reg?.GetValue(ProductSettings.Current.ProductList.First(Function(x) x.ProductID = pro).LinkRegistryName)
             If (LinkProdotto Is Nothing) OrElse (LinkProdotto = "") Then
                 'Trovo il percorso del prodotto e lo salvo
                 LinkProdotto = Fn.FindFileMaxSize(ProductLinkRoot, ProductSettings.Current.GetProductInfo(pro).ProductEXE)
@@ -168,7 +168,7 @@ Public Class ProductLink
     Public Shared Function GetParams(parName As Object) As String
         Dim args() As String = Environment.GetCommandLineArgs
         For Each itm In args
-            If itm.Substring(0, 3).ToUpper = parName Then
+            If itm.Length >= 3 AndAlso itm.Substring(0, 3).ToUpper = parName Then
                 Return itm.Substring(3)
             End If
         Next

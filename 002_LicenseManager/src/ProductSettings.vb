@@ -37,9 +37,12 @@ Public NotInheritable Class ProductSettings
     Private Shared Sub ReadSerialization()
         ' Leggo il file di configurazione
         Dim inputfile = New System.IO.StreamReader(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetEntryAssembly.Location) & "\" & FILE_CONFIG)
-        Dim xIn = New System.Xml.Serialization.XmlSerializer(istanza.GetType)
-        istanza = xIn.Deserialize(inputfile)
-        inputfile.Close()
+        Try
+            Dim xIn = New System.Xml.Serialization.XmlSerializer(istanza.GetType)
+            istanza = xIn.Deserialize(inputfile)
+        Finally
+            inputfile.Close()
+        End Try
     End Sub
 
 #End Region

@@ -73,12 +73,16 @@ Public Class frmConfigureConnection
     Private Sub btnAutoConfiguraTutti_Click(sender As  Object, e As  System.EventArgs) Handles btnAutoConfiguraTutti.Click
         Dim mConnectedListProduct As List(Of ProductInfo)
         ' Same licence filter as InitialazeConnection; keep the two in step so every listed
-        ' product is cleared.
+        ' product is configured.
         mConnectedListProduct = (From x In ProductSettings.Current.ProductList Where License.CurrentProductInfo.ConnectedProducts.Contains(x.ProductID)).ToList()
         For Each mProduct As ProductInfo In mConnectedListProduct
+            Dim mPercorso As String = ProductConnection.GetProductConnection(mProduct.ProductID)
             ProductConnection.SaveProducConnection(mProduct.ProductID, "")
+            ' With the saved path cleared, GetProductConnection searches and saves the database it
+            ' finds; when it finds none, the previous path is saved back.
+            If ProductConnection.GetProductConnection(mProduct.ProductID) Is Nothing Then ProductConnection.SaveProducConnection(mProduct.ProductID, If(mPercorso, ""))
         Next
-        ' Rebinding makes the repeater redraw each row from the now-empty saved paths.
+        ' Rebinding makes the repeater redraw each row from the newly saved paths.
         InitialazeConnection()
     End Sub
 End Class

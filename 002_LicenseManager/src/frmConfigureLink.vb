@@ -73,12 +73,16 @@ Public Class frmConfigureLink
 
     Private Sub btnAutoConfiguraTutti_Click(sender As Object, e As EventArgs) Handles btnAutoConfiguraTutti.Click
 
-        ' Must match the filter in InitialazeLink so exactly the listed products are reset.
+        ' Must match the filter in InitialazeLink so exactly the listed products are configured.
         Dim pSource As List(Of ProductInfo) = (From x As ProductInfo In ProductSettings.Current.ProductList Where License.CurrentProductInfo.LinkedProducts.Contains(x.ProductID)).ToList
 
         For Each pInfo As ProductInfo In pSource
 
+            Dim pLink As String = ProductLink.GetProductLink(pInfo.ProductID)
             ProductLink.SaveProductLink(pInfo.ProductID, "")
+            ' With the saved link cleared, GetProductLink searches and saves the executable it finds;
+            ' when it finds none, the previous link is saved back.
+            If ProductLink.GetProductLink(pInfo.ProductID) Is Nothing Then ProductLink.SaveProductLink(pInfo.ProductID, If(pLink, ""))
 
         Next
 
