@@ -410,7 +410,7 @@ Public Class OrmDb
         If numero.Trim = "" Then
             Return "NULL"
         Else
-            Return LetteraleNumerico(numero.ToString.Replace(",", "."))
+            Return LetteraleNumerico(numero.Replace(",", "."))
         End If
     End Function
     Public Function fBool(ByVal valore As Boolean) As String
@@ -545,9 +545,7 @@ Public Class OrmDb
             Case SqlDialetto.Access
                 Dim comm As New OdbcCommand(sql, connessioneUtilizzare)
                 comm.Transaction = transazioneUtilizzare
-                Dim dr As OdbcDataReader = Nothing
-                dr = comm.ExecuteReader()
-                Return dr
+                Return comm.ExecuteReader()
             Case SqlDialetto.Mysql
                 Throw New NotImplementedException
             Case SqlDialetto.Oracle
@@ -555,8 +553,7 @@ Public Class OrmDb
             Case SqlDialetto.SQLServer
                 Dim comm As New SqlCommand(sql, connessioneUtilizzare)
                 comm.Transaction = transazioneUtilizzare
-                Dim dr As SqlDataReader = comm.ExecuteReader()
-                Return dr
+                Return comm.ExecuteReader()
             Case Else
                 Throw New NotImplementedException
         End Select
@@ -863,7 +860,6 @@ Public Class OrmDb
         End Select
     End Sub
     Public Function SchemaDB() As DataTable
-        Dim result As DataTable
         Select Case TipoDialettoSQL
             Case SqlDialetto.Access
                 Dim cnn As New OdbcConnection(StringaConnessione)
@@ -876,8 +872,7 @@ Public Class OrmDb
                 End Try
                 Dim dv As New DataView(schema, "TABLE_TYPE = 'TABLE'", "", DataViewRowState.CurrentRows)
                 dv.Sort = "TABLE_NAME"
-                result = dv.ToTable()
-                Return result
+                Return dv.ToTable()
             Case SqlDialetto.SQLServer
                 Dim cnn As New SqlConnection(StringaConnessione)
                 Dim schema As New DataTable
@@ -889,8 +884,7 @@ Public Class OrmDb
                 End Try
                 Dim dv As New DataView(schema, "TABLE_TYPE = 'BASE TABLE'", "", DataViewRowState.CurrentRows)
                 dv.Sort = "TABLE_NAME"
-                result = dv.ToTable()
-                Return result
+                Return dv.ToTable()
             Case Else
                 Throw New NotImplementedException
         End Select

@@ -45,7 +45,7 @@ Public MustInherit Class OrmTable
         Dim RelatedEntities = From x In Me.GetType().GetProperties Where x.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True).Length > 0
 
         For Each RelatedEntitiesProperty In RelatedEntities
-            Dim FKss As OrmForeignKeyAttribute() = RelatedEntitiesProperty.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True)
+            Dim ForeignKeys As OrmForeignKeyAttribute() = RelatedEntitiesProperty.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True)
 
 
             For Each RelatedEntity As OrmTable In RelatedEntitiesProperty.GetValue(Me, Nothing)
@@ -53,7 +53,7 @@ Public MustInherit Class OrmTable
                 RelatedEntity.Connection = Me.Connection
                 RelatedEntity.Transaction = Me.Transaction
 
-                For Each fk As OrmForeignKeyAttribute In FKss
+                For Each fk As OrmForeignKeyAttribute In ForeignKeys
                     Dim LocalProp = (From x In MyClass.GetType().GetProperties() Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Count > 0 AndAlso x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First.Name() = fk.LocalKey()).First
 
                     Dim ForeignProp = (From x In RelatedEntity.GetType().GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Count > 0 AndAlso x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First.Name() = fk.ForeignKey()).First
@@ -221,9 +221,9 @@ Public MustInherit Class OrmTable
             Next
             Where = Where.Substring(0, Where.Length - 4)
 
-            Dim Columns1 = From x In Me.GetType.GetProperties() Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0
+            Dim ColumnProperties = From x In Me.GetType.GetProperties() Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0
 
-            For Each cc As Reflection.PropertyInfo In Columns1
+            For Each cc As Reflection.PropertyInfo In ColumnProperties
                 Dim cdAtt = cc.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
 
                 Columns &= cdAtt.Name() & ","
@@ -240,7 +240,7 @@ Public MustInherit Class OrmTable
 
             If dt.Rows.Count = 0 Then Throw New Exception("Entità non presente nel database")
 
-            For Each cc As Reflection.PropertyInfo In Columns1
+            For Each cc As Reflection.PropertyInfo In ColumnProperties
                 Dim cdAtt = cc.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
 
                 Columns &= cdAtt.Name() & ","
@@ -267,16 +267,16 @@ Public MustInherit Class OrmTable
 
 
         For Each RelatedEntitiesProperty In RelatedEntities
-            Dim FKss As OrmForeignKeyAttribute() = RelatedEntitiesProperty.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True)
+            Dim ForeignKeys As OrmForeignKeyAttribute() = RelatedEntitiesProperty.GetCustomAttributes(GetType(OrmForeignKeyAttribute), True)
 
             RelatedEntitiesProperty.SetValue(Me, Activator.CreateInstance(RelatedEntitiesProperty.PropertyType), Nothing)
 
             Dim item = RelatedEntitiesProperty.GetValue(Me, Nothing)
 
-            Dim antt = GetGenericListType(item)
-            Dim tdAtt As OrmTableDefinitionAttribute = antt.GetCustomAttributes(GetType(OrmTableDefinitionAttribute), True).First
+            Dim RelatedEntityType = GetGenericListType(item)
+            Dim tdAtt As OrmTableDefinitionAttribute = RelatedEntityType.GetCustomAttributes(GetType(OrmTableDefinitionAttribute), True).First
 
-            Dim cols = From x In antt.GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0 AndAlso x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First.PrimaryKey() Select x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
+            Dim cols = From x In RelatedEntityType.GetProperties Where x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).Length > 0 AndAlso x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First.PrimaryKey() Select x.GetCustomAttributes(GetType(OrmColumnDefinitionAttribute), True).First
 
             Columns = " SELECT "
             Where = " WHERE "
@@ -287,7 +287,7 @@ Public MustInherit Class OrmTable
 
             Columns = Columns.Substring(0, Columns.Length - 1)
 
-            For Each fk As OrmForeignKeyAttribute In FKss
+            For Each fk As OrmForeignKeyAttribute In ForeignKeys
                 Dim LocalProp = Me.GetPropertyByDatabaseName(fk.LocalKey)
                 Dim ColDefLocalFk = Me.GetColumnDefinitionByDatabaseName(fk.LocalKey)
 
@@ -296,25 +296,25 @@ Public MustInherit Class OrmTable
 
             Where = Where.Substring(0, Where.Length - 4)
 
-            Dim ds As DataTable = Nothing
+            Dim dt As DataTable = Nothing
 
-            Db.ExecQry(Columns & " FROM " & tdAtt.Name & " " & Where, ds, Connection, Transaction)
+            Db.ExecQry(Columns & " FROM " & tdAtt.Name & " " & Where, dt, Connection, Transaction)
 
-            For Each dr As DataRow In ds.Rows
-                Dim l = Activator.CreateInstance(antt, Db, Connection, Transaction)
+            For Each dr As DataRow In dt.Rows
+                Dim RelatedEntity = Activator.CreateInstance(RelatedEntityType, Db, Connection, Transaction)
 
-                RelatedEntitiesProperty.GetValue(Me, Nothing).Add(l)
+                RelatedEntitiesProperty.GetValue(Me, Nothing).Add(RelatedEntity)
 
-                For Each dc As DataColumn In ds.Columns
-                    Dim piZZero As Reflection.PropertyInfo = l.GetPropertyByDatabaseName(dc.ColumnName)
+                For Each dc As DataColumn In dt.Columns
+                    Dim ColumnProp As Reflection.PropertyInfo = RelatedEntity.GetPropertyByDatabaseName(dc.ColumnName)
 
-                    piZZero.SetValue(l, dr.Item(dc.ColumnName), Nothing)
-                    SqlFromDatabaseFormat(dr.Item(dc.ColumnName), dr.Item(dc.ColumnName).GetType(), piZZero.PropertyType)
+                    ColumnProp.SetValue(RelatedEntity, dr.Item(dc.ColumnName), Nothing)
+                    SqlFromDatabaseFormat(dr.Item(dc.ColumnName), dr.Item(dc.ColumnName).GetType(), ColumnProp.PropertyType)
 
                 Next
 
 
-                l.GetFromDatabase(l, True)
+                RelatedEntity.GetFromDatabase(RelatedEntity, True)
 
             Next
 
