@@ -285,21 +285,21 @@ Public NotInheritable Class ProductConfiguration
     ''' must already exist, because OpenSubKey returns Nothing for a missing key.
     ''' </summary>
     Public Shared Function Check() As Boolean
-        Dim configured As Boolean = False
+        Dim toConfigure As Boolean = False
         Dim rkHKCU As RegistryKey
         rkHKCU = Registry.CurrentUser.OpenSubKey(License.CurrentProductInfo.PathConfig)
         Dim o = rkHKCU.GetValue(CONF_NAME_NOME_DATABASE)
         ' With no database configured, the form opens without asking first. An existing file
         ' skips the form completely.
         If o Is Nothing OrElse o.ToString.Trim() = "" Then
-            configured = True
+            toConfigure = True
         ElseIf Not IO.File.Exists(o) Then
             If MessageBox.Show("Non è stato trovato il file del database utilizzato al programma, riverificare la configurazione?", "Attenzione", MessageBoxButtons.YesNo, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.Yes Then
                 Return False
             End If
-            configured = True
+            toConfigure = True
         End If
-        If configured Then
+        If toConfigure Then
             Dim frmc As New frmConfigurazione
             If frmc.ShowDialog() <> Windows.Forms.DialogResult.OK Then
                 Return False
