@@ -5,7 +5,7 @@ Public Class frmConfigureLink
 
 #Region "EVENT HANDLER"
 
-    Private Sub frmConfigureConnection_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmConfigureLink_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         InitialazeLink()
 
