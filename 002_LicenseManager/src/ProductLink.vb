@@ -177,7 +177,7 @@ Public Class ProductLink
 
     Public Shared Sub OpenIfClosed(pro As ProductInfo.ProductType, username As String, password As String)
 
-        Dim ProductName = ProductSettings.Current.ProductList.First(Function(x) x.ProductID = pro)
+        Dim pInfo = ProductSettings.Current.ProductList.First(Function(x) x.ProductID = pro)
 
         Dim commandLine As String = ""
         If ProductConfiguration.Current.AccertaTu Or ProductConfiguration.Current.GEDATEnterpise Then
