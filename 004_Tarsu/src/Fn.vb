@@ -95,8 +95,6 @@ Public Class Fn
 
     Public Shared Sub DatatableAggiornaColonne(ByRef tbl As DataTable, ByVal colonna As String, ByVal valore As String, ByVal nuovacolonna As String, ByVal nuovovalore As String)
 
-        Dim listaIndex As New List(Of Integer)
-
         For Indice = 0 To tbl.Rows.Count - 1
 
             If tbl.Rows(Indice)(colonna).ToString.ToUpper = valore.ToUpper Then
@@ -109,7 +107,7 @@ Public Class Fn
 
 
     Public Shared Sub EliminaRighe(ByRef tbl As DataTable, ByVal campo As String, ByVal valore As String)
-        For Each sng As DataRow In tbl.Rows
+        For Each riga As DataRow In tbl.Rows
 
         Next
     End Sub
@@ -194,7 +192,7 @@ Public Class Fn
 
     Public Shared Sub GrigliaRiempiDisconnesso(ByVal griglia As DataGridView, ByVal tbl As DataTable)
         'Pulisce la griglia, prepara le colonne e aggiunge le righe
-        Dim i As String
+        Dim i As Integer
         'Svuoto la griglia
         griglia.Rows.Clear()
         'Preparo le colonne
@@ -338,7 +336,7 @@ Public Class Fn
         Dim contatore As Integer = 0
         ' An empty file gives 0, and a final line break does not add an extra line.
         While Not reader.EndOfStream
-            Dim str As String = reader.ReadLine
+            reader.ReadLine()
             contatore += 1
         End While
         reader.Close()
