@@ -346,12 +346,12 @@ Public Class InfoField
                 val = val.Trim
             End If
         End If
-        Dim tmp As String
+        Dim valoreVuoto As String
 
         ' This is an exact match against the trimmed value, and it runs before the replacements.
         If VuotoSeValori IsNot Nothing Then
-            For Each tmp In VuotoSeValori
-                If tmp = val Then
+            For Each valoreVuoto In VuotoSeValori
+                If valoreVuoto = val Then
                     val = ""
                     Exit For
                 End If
