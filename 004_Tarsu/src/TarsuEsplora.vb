@@ -908,7 +908,7 @@ Public Class TarsuEsplora
         Dim foglio As String = ""
         Dim numero As String = ""
         Dim denominatore As String = ""
-        Dim sub2 As String = ""
+        Dim subalterno As String = ""
 
         ' The upper bound is evaluated once when the loop starts, so after removals it is larger
         ' than the real row count. The check below ends the loop at that point.
@@ -917,12 +917,12 @@ Public Class TarsuEsplora
             ' Values are compared through ToString, so DBNull and an empty string count as equal.
             ' Example: rows K1 from import 7, K1 from import 4 and K2 from import 4 leave K1 from
             ' import 7 and K2 from import 4.
-            If tbl.Rows(i)("SezUrb").ToString() <> sezUrb Or tbl.Rows(i)("Foglio").ToString() <> foglio Or tbl.Rows(i)("Numero").ToString() <> numero Or tbl.Rows(i)("Denominatore").ToString() <> denominatore Or tbl.Rows(i)("Sub").ToString() <> sub2 Then
+            If tbl.Rows(i)("SezUrb").ToString() <> sezUrb Or tbl.Rows(i)("Foglio").ToString() <> foglio Or tbl.Rows(i)("Numero").ToString() <> numero Or tbl.Rows(i)("Denominatore").ToString() <> denominatore Or tbl.Rows(i)("Sub").ToString() <> subalterno Then
                 sezUrb = tbl.Rows(i)("SezUrb").ToString()
                 foglio = tbl.Rows(i)("Foglio").ToString()
                 numero = tbl.Rows(i)("Numero").ToString()
                 denominatore = tbl.Rows(i)("Denominatore").ToString()
-                sub2 = tbl.Rows(i)("Sub").ToString()
+                subalterno = tbl.Rows(i)("Sub").ToString()
             Else
                 ' After RemoveAt the next row moves into index i. Stepping i back makes Next visit
                 ' that index again, so no row is skipped.
