@@ -21,7 +21,6 @@ Public Class TaresImport
             Dim myds As System.Data.DataSet = New DataSet
             Dim myTable As DataTable = New DataTable
             Dim sqlControllo As String
-            Dim command As OdbcCommand
             myds.ReadXmlSchema(System.IO.Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location) & "\Schema\TARSU_TARES_2013.XSD")
             ' Lets rows that break the schema's keys or relations still load instead of failing
             ' the read.
