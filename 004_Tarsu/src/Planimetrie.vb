@@ -186,8 +186,8 @@ Public Class Planimetrie
 
     Public Shared Sub ApriFileAvviso(ByVal IDImport As String, ByVal numProtocollo As String)
         Dim nomeAvviso As String = LicenseManager.ProductConfiguration.Current.PathFile & "\ArchivioPlanimetrie\" & IDImport & "\"
-        Dim tmp() As String = numProtocollo.Split(" ")
-        nomeAvviso &= tmp(1) & tmp(0) & "-" & tmp(2).TrimStart("0"c) & ".pdf"
+        Dim partiProtocollo() As String = numProtocollo.Split(" ")
+        nomeAvviso &= partiProtocollo(1) & partiProtocollo(0) & "-" & partiProtocollo(2).TrimStart("0"c) & ".pdf"
         If Not System.IO.File.Exists(nomeAvviso) Then Throw New Exception("File di avviso non trovato")
         System.Diagnostics.Process.Start(nomeAvviso)
     End Sub
