@@ -49,7 +49,6 @@ Public Class Planimetrie
         Dim sr As New System.IO.StreamReader(nomeFile)
 
         Dim line As String = ""
-        Dim elementiLetti() As String
 
         '#1 - Creo la cartella destinazione
         Dim idImport As String = DB.ProssimoID("IDImport", "CAT_PlanimetrieImport", conn, trans)
@@ -75,7 +74,6 @@ Public Class Planimetrie
                 recordCorrente += 1
                 RaiseEvent MessaggioImport("Import file: riga " & recordCorrente.ToString & " di " & numRigheDaImportare, nomeFile, nomeFile)
                 line = sr.ReadLine()
-                elementiLetti = line.Split("|")
 
                 Dim InfoField As InfoField
                 Dim SQLCampi As String = ""
