@@ -49,7 +49,6 @@ Public Class Planimetrie
         Dim sr As New System.IO.StreamReader(nomeFile)
 
         Dim line As String = ""
-        Dim elementiLetti() As String
 
         '#1 - Creo la cartella destinazione
         Dim idImport As String = DB.ProssimoID("IDImport", "CAT_PlanimetrieImport", conn, trans)
@@ -75,7 +74,6 @@ Public Class Planimetrie
                 recordCorrente += 1
                 RaiseEvent MessaggioImport("Import file: riga " & recordCorrente.ToString & " di " & numRigheDaImportare, nomeFile, nomeFile)
                 line = sr.ReadLine()
-                elementiLetti = line.Split("|")
 
                 Dim InfoField As InfoField
                 Dim SQLCampi As String = ""
@@ -186,8 +184,8 @@ Public Class Planimetrie
 
     Public Shared Sub ApriFileAvviso(ByVal IDImport As String, ByVal numProtocollo As String)
         Dim nomeAvviso As String = LicenseManager.ProductConfiguration.Current.PathFile & "\ArchivioPlanimetrie\" & IDImport & "\"
-        Dim tmp() As String = numProtocollo.Split(" ")
-        nomeAvviso &= tmp(1) & tmp(0) & "-" & tmp(2).TrimStart("0"c) & ".pdf"
+        Dim partiProtocollo() As String = numProtocollo.Split(" ")
+        nomeAvviso &= partiProtocollo(1) & partiProtocollo(0) & "-" & partiProtocollo(2).TrimStart("0"c) & ".pdf"
         If Not System.IO.File.Exists(nomeAvviso) Then Throw New Exception("File di avviso non trovato")
         System.Diagnostics.Process.Start(nomeAvviso)
     End Sub
