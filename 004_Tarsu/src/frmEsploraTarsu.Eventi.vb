@@ -262,9 +262,8 @@ Partial Public Class frmEsploraTarsu
         If grdFabbricati.Columns("IncrociaDocfa") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdFabbricati.Columns("IncrociaDocfa").Index Then
             ' Values are read from the clicked row: the grid may raise CellClick before it selects
             ' that row (Mono does), so SelectedRows can still be empty or hold the previous row.
-            Dim strTest2 As String = Me.grdFabbricati.Rows(e.RowIndex).Cells("IncrociaDocfa").Value.ToString
             ' Only "S" opens the form. Any other value leaves the click without effect.
-            If strTest2 = "S" Then
+            If Me.grdFabbricati.Rows(e.RowIndex).Cells("IncrociaDocfa").Value.ToString = TESTO_DOCFA_PRESENTE Then
                 'Istanzazione Docfa
                 frmDocfa = New frmDocfa
                 With frmDocfa
@@ -282,8 +281,7 @@ Partial Public Class frmEsploraTarsu
         End If
         'Apertura Form PlanimetriaDocfa se il click è sul pulsante
         If grdFabbricati.Columns("IncrociaPlanimetria") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdFabbricati.Columns("IncrociaPlanimetria").Index Then
-            Dim strTest2 As String = Me.grdFabbricati.Rows(e.RowIndex).Cells("IncrociaPlanimetria").Value.ToString
-            If strTest2 = "S" Then
+            If Me.grdFabbricati.Rows(e.RowIndex).Cells("IncrociaPlanimetria").Value.ToString = TESTO_PLANIMETRIA_PRESENTE Then
                 'Istanzazione PlanimetriaDocfa
                 frmPlanimetrie = New frmPlanimetrie
                 With frmPlanimetrie
@@ -308,8 +306,7 @@ Partial Public Class frmEsploraTarsu
         Dim frmPlanimetrie As frmPlanimetrie
         'Verifica se la colonna è quella di Docfa
         If grdSoggettiFabbricati.Columns("IncrociaDocfa") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdSoggettiFabbricati.Columns("IncrociaDocfa").Index Then
-            Dim strTest2 As String = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("IncrociaDocfa").Value.ToString
-            If strTest2 = "S" Then
+            If Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("IncrociaDocfa").Value.ToString = TESTO_DOCFA_PRESENTE Then
                 'Istanzazione Docfa
                 frmDocfa = New frmDocfa
                 With frmDocfa
@@ -327,8 +324,7 @@ Partial Public Class frmEsploraTarsu
         End If
         'Apertura Form PlanimetriaDocfa se il click è sul pulsante
         If grdSoggettiFabbricati.Columns("IncrociaPlanimetria") Is Nothing = False And e.RowIndex <> -1 AndAlso e.ColumnIndex = grdSoggettiFabbricati.Columns("IncrociaPlanimetria").Index Then
-            Dim strTest2 As String = Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("IncrociaPlanimetria").Value.ToString
-            If strTest2 = "S" Then
+            If Me.grdSoggettiFabbricati.Rows(e.RowIndex).Cells("IncrociaPlanimetria").Value.ToString = TESTO_PLANIMETRIA_PRESENTE Then
                 'Istanzazione PlanimetriaDocfa
                 frmPlanimetrie = New frmPlanimetrie
                 With frmPlanimetrie

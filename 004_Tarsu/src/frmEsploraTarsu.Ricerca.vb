@@ -461,7 +461,7 @@ Partial Public Class frmEsploraTarsu
         ' value stays a plain text cell. The grid must contain an IncrociaDocfa column.
         For Each row As DataGridViewRow In griglia.Rows
             'Aggiungo pulsante Docfa con mondo Tucano
-            If row.Cells("IncrociaDocfa").Value = "S" Then
+            If row.Cells("IncrociaDocfa").Value = TESTO_DOCFA_PRESENTE Then
                 row.Cells("IncrociaDocfa") = New DataGridViewButtonCell
                 With DirectCast(row.Cells("IncrociaDocfa"), DataGridViewButtonCell)
                     .Style.ForeColor = Color.Red
