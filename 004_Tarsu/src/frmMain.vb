@@ -61,9 +61,9 @@ Public Class frmMain
         'frmLogon del programma
 
         lblDescrizioneLogIn.Text = "Utente attualmente connesso:" + Sicurezza.Username + " in data " + DateTime.Now.ToString
-        ' The build number 16 also goes to ControllaAggiornamento. Changing one without the other
-        ' makes the title and the update check disagree.
-        Me.Text = "Leggi Tarsu  v. " & 3 & "." & 4 & " Build " & 16
+        ' The build number RisorseGlobali.BUILD also goes to ControllaAggiornamento, so the title
+        ' and the update check agree.
+        Me.Text = "Leggi Tarsu  v. " & RisorseGlobali.RELEASE & "." & RisorseGlobali.VERSIONE & " Build " & RisorseGlobali.BUILD
 
 
         ' With municipality licences the text leaves out "Comune di". Both branches read the same
@@ -199,7 +199,7 @@ Public Class frmMain
     Private Sub btnControllaAggiornamenti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnControllaAggiornamenti.Click
         Try
             Dim LiveUpdate As New Updater.Classi.Aggiornamento()
-            LiveUpdate.ControllaAggiornamento(16, True)
+            LiveUpdate.ControllaAggiornamento(RisorseGlobali.BUILD, True)
 
         Catch ex As Exception
             MessageBox.Show("Impossibile controllare la presenza di aggiornamenti." & vbCrLf & "-" & ex.Message & vbCrLf & vbCrLf & _
