@@ -119,18 +119,18 @@ Public Class frmImportDatiMetriciTarsu
             btnRimuovi.Enabled = False
             btnChiudi.Enabled = False
             ProgressBar1.Style = ProgressBarStyle.Marquee
-            Dim listaIDD As List(Of InformazioniFlusso) = New List(Of InformazioniFlusso)
+            Dim lista As List(Of InformazioniFlusso) = New List(Of InformazioniFlusso)
             For Each x As ListViewItem In lstFileImport.Items
-                Dim xx As InformazioniFlusso = New InformazioniFlusso()
-                xx.Path = IO.Path.Combine(x.SubItems(1).Text, x.SubItems(0).Text)
+                Dim info As InformazioniFlusso = New InformazioniFlusso()
+                info.Path = IO.Path.Combine(x.SubItems(1).Text, x.SubItems(0).Text)
                 ' If the hidden column is empty, IDImport is left as Nothing. VB's = treats
                 ' Nothing as equal to "", so DoWork still imports the file.
                 If x.SubItems(3).Text <> "" Then
-                    xx.IDImport = x.SubItems(3).Text
+                    info.IDImport = x.SubItems(3).Text
                 End If
-                listaIDD.Add(xx)
+                lista.Add(info)
             Next
-            bwkImport.RunWorkerAsync(listaIDD)
+            bwkImport.RunWorkerAsync(lista)
         End If
     End Sub
  
@@ -195,20 +195,20 @@ Public Class frmImportDatiMetriciTarsu
     End Sub
 
     Private Sub bwkImport_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bwkImport.DoWork
-        Dim x As InformazioniFlusso
-        For Each x In CType(e.Argument, List(Of InformazioniFlusso))
+        Dim info As InformazioniFlusso
+        For Each info In CType(e.Argument, List(Of InformazioniFlusso))
             Try
                 ' Rows that are already imported or invalid are skipped without changing their
                 ' status.
-                If x.IDImport = "" Then
-                    AggiornaImportato(x.Path, -1, "")
-                    TarsuImport.EseguiImport(x.Path)
-                    AggiornaImportato(x.Path, 0, "")
+                If info.IDImport = "" Then
+                    AggiornaImportato(info.Path, -1, "")
+                    TarsuImport.EseguiImport(info.Path)
+                    AggiornaImportato(info.Path, 0, "")
                 End If
             Catch ex As Exception
                 ' An exception on one file marks only that row and the loop continues with the
                 ' next file.
-                AggiornaImportato(x.Path, 2, ex.Message)
+                AggiornaImportato(info.Path, 2, ex.Message)
             End Try
         Next
     End Sub

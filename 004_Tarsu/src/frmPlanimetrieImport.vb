@@ -151,14 +151,14 @@ Public Class frmPlanimetrieImport
       ' is empty.
       Dim lst As New List(Of InformazioniFlusso)
       For Each elem As ListViewItem In Me.lstFileImport.Items
-        Dim x As New InformazioniFlusso
-        x.Path = elem.SubItems(1).Text
-        x.NomeFile = elem.SubItems(0).Text
+        Dim info As New InformazioniFlusso
+        info.Path = elem.SubItems(1).Text
+        info.NomeFile = elem.SubItems(0).Text
         'Se è valorizzato id import, significa che il file è già importato e faccio direttamente l'update
         If elem.SubItems(3).Text <> "" Then
-          x.IDImport = elem.SubItems(3).Text
+          info.IDImport = elem.SubItems(3).Text
         End If
-        lst.Add(x)
+        lst.Add(info)
       Next
       Me.bwkImport.RunWorkerAsync(lst)
     End If
