@@ -89,7 +89,7 @@ Public Class frmSincronizzaDatiMetriciPlanimetrie
         pbarStatoIncroci.Maximum = max
         pbarStatoIncroci.Value = corrente
         pbarStatoIncroci.Refresh()
-        lblPercentuale.Text = Fn.FormattaVirgola(Math.Round(If(max = 0, 1, CType(corrente, Double) / CType(max, Double)) * 100, 2).ToString) & " %"
+        lblPercentuale.Text = Fn.FormattaVirgola(Math.Round(If(max = 0, 1, corrente / max) * 100, 2).ToString) & " %"
         lblDescrizione.Text = descrizione
         lblDescrizione.Refresh()
     End Sub
