@@ -21,10 +21,8 @@ Public Class frmSincronizzaDatiMetriciDocfa
     End Sub
 
     Private Sub btnAnnullaOperazione_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAnnullaOperazione.Click
-        Dim messaggio As String
         pausaOperazione = True
-        messaggio = "Annullare l'operazione?"
-        If MessageBox.Show(messaggio, "Attenzione", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
+        If MessageBox.Show("Annullare l'operazione?", "Attenzione", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
             annullaOperazione = True
         End If
         pausaOperazione = False
