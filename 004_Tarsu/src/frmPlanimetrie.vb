@@ -4,7 +4,7 @@ Public Class frmPlanimetrie
     ''' Runs on Shown, so the public lblSezione, lblFoglio, lblNumero and lblSubalterno labels must
     ''' be set before the form is displayed.
     ''' </summary>
-    Private Sub frmDocfa_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frmPlanimetrie_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
         Call RicercaPlanimetrie()
 
     End Sub
