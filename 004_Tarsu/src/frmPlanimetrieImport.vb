@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class frmPlanimetrieImport
   Private importInCorso As Boolean = False
-  Dim myImmobFantasma As New Planimetrie
+  Dim myPlanimetrie As New Planimetrie
   ''' <summary>
   ''' Delegate used by AggiornaImportato to re-invoke itself on the UI thread when called from the
   ''' worker.
@@ -42,7 +42,7 @@ Public Class frmPlanimetrieImport
       If Not Me.ControllaSeFilePresente(nomeCompletoFile) Then
         ' Column 3 gets whatever ControllaFile leaves in errore for already-loaded files, "" for
         ' loadable ones and "-" for failures. Any non-empty value excludes the row from loading.
-        Select Case Me.myImmobFantasma.ControllaFile(errore, nomeCompletoFile, cartellaFile)
+        Select Case Me.myPlanimetrie.ControllaFile(errore, nomeCompletoFile, cartellaFile)
           Case Planimetrie.StatoControllo.Importato
             'Il file è già stato importato
             Dim elem As System.Windows.Forms.ListViewItem = Me.lstFileImport.Items.Add(New ListViewItem(New String() {nomeCompletoFile, cartellaFile, "File già importato, impossibile importare", errore}))
@@ -216,10 +216,10 @@ Public Class frmPlanimetrieImport
         If elem.IDImport = "" Then
           AggiornaImportato(elem.Path, elem.NomeFile, -1, "Import in corso...")
           'eseguo l'import del file 
-          RemoveHandler Me.myImmobFantasma.MessaggioImport, AddressOf Import_MessaggioImport
-          AddHandler Me.myImmobFantasma.MessaggioImport, AddressOf Import_MessaggioImport
+          RemoveHandler Me.myPlanimetrie.MessaggioImport, AddressOf Import_MessaggioImport
+          AddHandler Me.myPlanimetrie.MessaggioImport, AddressOf Import_MessaggioImport
 
-          Me.myImmobFantasma.EseguiImport(elem.Path, elem.NomeFile)
+          Me.myPlanimetrie.EseguiImport(elem.Path, elem.NomeFile)
           AggiornaImportato(elem.Path, elem.NomeFile, 0, "")
         End If
       Catch ex As Exception
